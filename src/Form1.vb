@@ -1,0 +1,12 @@
+''' <summary>
+''' The start menu: one button for each window that no other form opens.
+''' </summary>
+Public Class Form1
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Form17.Show()
+    End Sub
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Form46.Show()
+    End Sub
+End Class
