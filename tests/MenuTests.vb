@@ -1,6 +1,8 @@
 Imports 平方根2.My
 
 Public Class MenuTests
+    Inherits FormsTest
+
     <Fact>
     Sub MenuOpensTheExplanationsAndTheirButtonsDraw()
         Dim forms = MyProject.Forms

@@ -15,5 +15,10 @@ Namespace My
         Protected Overrides Sub OnCreateMainForm()
             Me.MainForm = Global.平方根2.Form1
         End Sub
+
+        'Mono draws no text in a label with a 3D border (the drills' titles) unless GDI+ draws it.
+        Protected Shared Shadows Function UseCompatibleTextRendering() As Boolean
+            Return True
+        End Function
     End Class
 End Namespace

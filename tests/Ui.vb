@@ -1,0 +1,43 @@
+Imports System.Reflection
+Imports 平方根2.My
+
+''' <summary>
+''' Each test starts from new forms: after it, every default instance is disposed, as Mono
+''' disposes a closed form only in a message loop, which the tests don't run.
+''' </summary>
+Public MustInherit Class FormsTest
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each p In GetType(MyProject.MyForms).GetProperties()
+            p.SetValue(MyProject.Forms, Nothing)
+        Next
+    End Sub
+End Class
+
+''' <summary>
+''' What a learner does that a control has no public method for, and what a test reads off a
+''' picture.
+''' </summary>
+Module Ui
+    ''' <summary>
+    ''' Clicks a control that has no PerformClick, such as a label.
+    ''' </summary>
+    Sub Click(control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' True when the rectangle holds an opaque dark pixel: something is drawn there.
+    ''' </summary>
+    Function HasInk(image As Image, x As Integer, y As Integer, width As Integer, height As Integer) As Boolean
+        Dim bmp As New Bitmap(image)
+        For i As Integer = x To x + width - 1
+            For j As Integer = y To y + height - 1
+                Dim c As Color = bmp.GetPixel(i, j)
+                If c.A > 128 AndAlso c.GetBrightness() < 0.5 Then Return True
+            Next
+        Next
+        Return False
+    End Function
+End Module
