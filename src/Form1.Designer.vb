@@ -25,43 +25,54 @@ Partial Class Form1
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.Button3 = New System.Windows.Forms.Button()
+        Me.Button4 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
+        '
+        'Button4
+        '
+        Me.Button4.Location = New System.Drawing.Point(12, 12)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(240, 31)
+        Me.Button4.TabIndex = 0
+        Me.Button4.Text = "ルートの加法減法1"
+        Me.Button4.UseVisualStyleBackColor = True
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(12, 49)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(240, 31)
+        Me.Button3.TabIndex = 1
+        Me.Button3.Text = "ルートの加法減法2"
+        Me.Button3.UseVisualStyleBackColor = True
         '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(12, 12)
+        Me.Button1.Location = New System.Drawing.Point(12, 86)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(240, 31)
-        Me.Button1.TabIndex = 0
+        Me.Button1.TabIndex = 2
         Me.Button1.Text = "√a+√b≠√(a+b)"
         Me.Button1.UseVisualStyleBackColor = True
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(12, 49)
+        Me.Button2.Location = New System.Drawing.Point(12, 123)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(240, 31)
-        Me.Button2.TabIndex = 1
+        Me.Button2.TabIndex = 3
         Me.Button2.Text = "ルートの有理化の不思議"
         Me.Button2.UseVisualStyleBackColor = True
-        '
-        'Button3
-        '
-        Me.Button3.Location = New System.Drawing.Point(12, 86)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(240, 31)
-        Me.Button3.TabIndex = 2
-        Me.Button3.Text = "ルートの加法減法2"
-        Me.Button3.UseVisualStyleBackColor = True
         '
         'Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(264, 129)
+        Me.ClientSize = New System.Drawing.Size(264, 166)
+        Me.Controls.Add(Me.Button4)
+        Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button3)
         Me.Name = "Form1"
         Me.Text = "平方根"
         Me.ResumeLayout(False)
@@ -71,4 +82,5 @@ Partial Class Form1
     Friend WithEvents Button1 As Button
     Friend WithEvents Button2 As Button
     Friend WithEvents Button3 As Button
+    Friend WithEvents Button4 As Button
 End Class

@@ -10,6 +10,10 @@ Public Class Form1
         Form46.Show()
     End Sub
 
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        Form11.Show()
+    End Sub
+
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Form21.Show()
     End Sub
