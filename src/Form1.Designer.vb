@@ -26,6 +26,7 @@ Partial Class Form1
         Me.Button2 = New System.Windows.Forms.Button()
         Me.Button3 = New System.Windows.Forms.Button()
         Me.Button4 = New System.Windows.Forms.Button()
+        Me.Button5 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'Button4
@@ -46,21 +47,30 @@ Partial Class Form1
         Me.Button3.Text = "ルートの加法減法2"
         Me.Button3.UseVisualStyleBackColor = True
         '
+        'Button5
+        '
+        Me.Button5.Location = New System.Drawing.Point(12, 86)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(240, 31)
+        Me.Button5.TabIndex = 2
+        Me.Button5.Text = "ルートの加法減法3"
+        Me.Button5.UseVisualStyleBackColor = True
+        '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(12, 86)
+        Me.Button1.Location = New System.Drawing.Point(12, 123)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(240, 31)
-        Me.Button1.TabIndex = 2
+        Me.Button1.TabIndex = 3
         Me.Button1.Text = "√a+√b≠√(a+b)"
         Me.Button1.UseVisualStyleBackColor = True
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(12, 123)
+        Me.Button2.Location = New System.Drawing.Point(12, 160)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(240, 31)
-        Me.Button2.TabIndex = 3
+        Me.Button2.TabIndex = 4
         Me.Button2.Text = "ルートの有理化の不思議"
         Me.Button2.UseVisualStyleBackColor = True
         '
@@ -68,9 +78,10 @@ Partial Class Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(264, 166)
+        Me.ClientSize = New System.Drawing.Size(264, 203)
         Me.Controls.Add(Me.Button4)
         Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.Button5)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
         Me.Name = "Form1"
@@ -83,4 +94,5 @@ Partial Class Form1
     Friend WithEvents Button2 As Button
     Friend WithEvents Button3 As Button
     Friend WithEvents Button4 As Button
+    Friend WithEvents Button5 As Button
 End Class

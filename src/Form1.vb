@@ -14,6 +14,10 @@ Public Class Form1
         Form11.Show()
     End Sub
 
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+        Form31.Show()
+    End Sub
+
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Form21.Show()
     End Sub

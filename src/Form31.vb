@@ -248,6 +248,8 @@ Public Class Form31
                 If kota1 = 0 Then
                     kota1st = "0"
                 End If
+                ' Pattern 1's answers are whole.
+                kota2st = "1"
 
 
                 ggb.FillRectangle(Brushes.White, 0, 0, 610, 130)
@@ -748,7 +750,8 @@ Public Class Form31
                 Exit Sub
             End If
 
-            If kota1st = TextBox5.Text Then
+            ' A whole answer is right only when the answer's denominator is 1.
+            If kota1st = TextBox5.Text And kota2st = "1" Then
                 ' Only the answer area from x = 450 is tinted, leaving the exercise on the left as
                 ' drawn.
                 g.FillRectangle(Brushes.LightCyan, 450, 0, 380, 130)
@@ -1090,7 +1093,7 @@ Public Class Form31
     End Sub
 
 
-    Private Sub PictureBox3_MouseDoubleClick(sender As Object, e As MouseEventArgs)
+    Private Sub PictureBox3_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles PictureBox3.MouseDoubleClick
 
 
         System.Windows.Forms.MessageBox.Show("カーソルがTextBox内にあるとき" & vbLf & vbLf &

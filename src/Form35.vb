@@ -1,0 +1,5 @@
+''' <summary>
+''' Only ever closed, by Form31.
+''' </summary>
+Public Class Form35
+End Class
