@@ -18,6 +18,11 @@ Public Class Form1
         Form31.Show()
     End Sub
 
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
+        Form51.Show()
+        Form45.Show()
+    End Sub
+
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Form21.Show()
     End Sub

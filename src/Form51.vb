@@ -375,6 +375,8 @@ Public Class Form51
 
 
                     End If
+                    ' A one-term answer has no other order.
+                    kota2st = kota1st
 
                 Else
                     ' √b × √b = b, so the first term becomes the integer a·b, e.g. √12 × √3 = 2·3

@@ -1,0 +1,5 @@
+''' <summary>
+''' Only ever closed, by Form41 and Form51.
+''' </summary>
+Public Class Form66
+End Class
