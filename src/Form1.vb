@@ -23,6 +23,11 @@ Public Class Form1
         Form45.Show()
     End Sub
 
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
+        Form61.Show()
+        Form65.Show()
+    End Sub
+
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Form21.Show()
     End Sub

@@ -1008,11 +1008,11 @@ Public Class Form61
 
     End Sub
     ''' <summary>
-    ''' Only digits and backspace can be typed. √ and signs reach the boxes only by code setting
-    ''' Text, which this filter does not see.
+    ''' Digits, backspace and a minus can be typed; a negative answer starts with it. √ reaches the
+    ''' box only by code setting Text, which this filter does not see.
     ''' </summary>
     Private Sub TextBox5_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox5.KeyPress
-        If (e.KeyChar < "0"c OrElse "9"c < e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back Then
+        If (e.KeyChar < "0"c OrElse "9"c < e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back AndAlso e.KeyChar <> "-"c Then
             e.Handled = True
             Exit Sub
         End If

@@ -28,6 +28,18 @@ Module Ui
     End Sub
 
     ''' <summary>
+    ''' Types text into a box key by key: a character its KeyPress handlers refuse is not added.
+    ''' </summary>
+    Sub Type(box As TextBox, text As String)
+        Dim onKeyPress = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For Each c As Char In text
+            Dim e As New KeyPressEventArgs(c)
+            onKeyPress.Invoke(box, {e})
+            If Not e.Handled Then box.Text &= c
+        Next
+    End Sub
+
+    ''' <summary>
     ''' True when the rectangle holds an opaque dark pixel: something is drawn there.
     ''' </summary>
     Function HasInk(image As Image, x As Integer, y As Integer, width As Integer, height As Integer) As Boolean
