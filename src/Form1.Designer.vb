@@ -27,6 +27,7 @@ Partial Class Form1
         Me.Button3 = New System.Windows.Forms.Button()
         Me.Button4 = New System.Windows.Forms.Button()
         Me.Button5 = New System.Windows.Forms.Button()
+        Me.Button6 = New System.Windows.Forms.Button()
         Me.Button7 = New System.Windows.Forms.Button()
         Me.Button8 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
@@ -67,30 +68,39 @@ Partial Class Form1
         Me.Button8.Text = "ルートの乗法公式利用1"
         Me.Button8.UseVisualStyleBackColor = True
         '
+        'Button6
+        '
+        Me.Button6.Location = New System.Drawing.Point(12, 160)
+        Me.Button6.Name = "Button6"
+        Me.Button6.Size = New System.Drawing.Size(240, 31)
+        Me.Button6.TabIndex = 4
+        Me.Button6.Text = "ルートの乗法公式利用2"
+        Me.Button6.UseVisualStyleBackColor = True
+        '
         'Button7
         '
-        Me.Button7.Location = New System.Drawing.Point(12, 160)
+        Me.Button7.Location = New System.Drawing.Point(12, 197)
         Me.Button7.Name = "Button7"
         Me.Button7.Size = New System.Drawing.Size(240, 31)
-        Me.Button7.TabIndex = 4
+        Me.Button7.TabIndex = 5
         Me.Button7.Text = "ルートの分配法則"
         Me.Button7.UseVisualStyleBackColor = True
         '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(12, 197)
+        Me.Button1.Location = New System.Drawing.Point(12, 234)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(240, 31)
-        Me.Button1.TabIndex = 5
+        Me.Button1.TabIndex = 6
         Me.Button1.Text = "√a+√b≠√(a+b)"
         Me.Button1.UseVisualStyleBackColor = True
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(12, 234)
+        Me.Button2.Location = New System.Drawing.Point(12, 271)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(240, 31)
-        Me.Button2.TabIndex = 6
+        Me.Button2.TabIndex = 7
         Me.Button2.Text = "ルートの有理化の不思議"
         Me.Button2.UseVisualStyleBackColor = True
         '
@@ -98,11 +108,12 @@ Partial Class Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(264, 277)
+        Me.ClientSize = New System.Drawing.Size(264, 314)
         Me.Controls.Add(Me.Button4)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button5)
         Me.Controls.Add(Me.Button8)
+        Me.Controls.Add(Me.Button6)
         Me.Controls.Add(Me.Button7)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
@@ -117,6 +128,7 @@ Partial Class Form1
     Friend WithEvents Button3 As Button
     Friend WithEvents Button4 As Button
     Friend WithEvents Button5 As Button
+    Friend WithEvents Button6 As Button
     Friend WithEvents Button7 As Button
     Friend WithEvents Button8 As Button
 End Class

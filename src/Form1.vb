@@ -28,6 +28,10 @@ Public Class Form1
         Form65.Show()
     End Sub
 
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        Form41.Show()
+    End Sub
+
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Form21.Show()
     End Sub

@@ -722,14 +722,14 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
                 Exit Sub
             End If
             ' In integer mode the answer is the first box followed by the second, and the second
-            ' begins with its own sign. Only the expression is compared here, not kotanaka.
-            ' Example: for 1/(√10+3), "√10" plus "-3" matches kota1st.
-            If kota1st = TextBox5.Text & TextBox8.Text Then
+            ' begins with its own sign. It is right only when the answer's denominator kotanaka is
+            ' "1". Example: for 1/(√10+3), "√10" plus "-3" matches kota1st.
+            If kota1st = TextBox5.Text & TextBox8.Text And kotanaka = "1" Then
                 g.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
                 Call kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Int32.Parse(Label8.Text) + 1).ToString
-            ElseIf kota2st = TextBox5.Text & TextBox8.Text Then
+            ElseIf kota2st = TextBox5.Text & TextBox8.Text And kotanaka = "1" Then
                 g.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
                 Call kaitogosei()
                 Button1.Focus()
@@ -981,7 +981,7 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         Form66.Close()
     End Sub
 
-    Private Sub PictureBox3_MouseDoubleClick(sender As Object, e As MouseEventArgs)
+    Private Sub PictureBox3_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles PictureBox3.MouseDoubleClick
         MessageBox.Show("カーソルがTextBox内にあるとき" + vbLf + vbLf +
                         "　分数と整数の切替えは，「/」でも切替えができます。" + vbLf + vbLf +
                         "　分数の分子と分母の入力の切替えは，「＊」でも切替えができます。" + vbLf + vbLf +

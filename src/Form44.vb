@@ -24,6 +24,8 @@ Public Class Form44
             g.FillRectangle(Brushes.White, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
             Form42.PictureBox1.Image = canvas
             g.Dispose()
+            ' The record starts again, so the next problem goes into the first cell.
+            Form41.monsu = 1
 
         ElseIf result = DialogResult.No Then
             'メッセージボックスで、"いいえ"を選択
