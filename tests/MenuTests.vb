@@ -15,6 +15,22 @@ Public Class MenuTests
         Assert.True(forms.Form46.Visible)
         forms.Form46.Button1.PerformClick()
         Assert.NotNull(forms.Form46.PictureBox1.Image)
-        forms.Form1.Close()
+    End Sub
+
+    <Fact>
+    Sub MenuOpensEveryDrillWithItsTitleWindow()
+        Dim forms = MyProject.Forms
+        forms.Form1.Show()
+        Dim drills As New Dictionary(Of Button, Form) From {
+            {forms.Form1.Button4, forms.Form11}, {forms.Form1.Button3, forms.Form21},
+            {forms.Form1.Button5, forms.Form31}, {forms.Form1.Button6, forms.Form41},
+            {forms.Form1.Button7, forms.Form51}, {forms.Form1.Button8, forms.Form61}}
+        For Each drill In drills
+            drill.Key.PerformClick()
+            Assert.True(drill.Value.Visible)
+            Assert.Equal(drill.Key.Text, drill.Value.Controls("Label3").Text)
+        Next
+        Assert.True(forms.Form45.Visible)
+        Assert.True(forms.Form65.Visible)
     End Sub
 End Class
