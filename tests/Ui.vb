@@ -21,6 +21,18 @@ End Class
 ''' </summary>
 Module Ui
     ''' <summary>
+    ''' Shows new problems in a drill, as its 次の問題 (Button1) does, until one fits.
+    ''' </summary>
+    Sub NextProblemUntil(drill As Form, fits As Func(Of Boolean))
+        drill.Show()
+        Dim button1 = CType(drill.Controls("Button1"), Button)
+        Do
+            button1.Show()
+            button1.PerformClick()
+        Loop Until fits()
+    End Sub
+
+    ''' <summary>
     ''' Clicks a control that has no PerformClick, such as a label.
     ''' </summary>
     Sub Click(control As Control)

@@ -5,17 +5,6 @@ Public Class Unit3Tests
 
     ReadOnly f As Form31 = MyProject.Forms.Form31
 
-    ''' <summary>
-    ''' Shows new problems, as 次の問題 does, until one fits.
-    ''' </summary>
-    Sub NextProblemUntil(fits As Func(Of Boolean))
-        f.Show()
-        Do
-            f.Button1.Show()
-            f.Button1.PerformClick()
-        Loop Until fits()
-    End Sub
-
     Sub AnswerAsFraction(numerator As String, denominator As String, sign As Integer)
         f.Button5.PerformClick()
         If sign = -1 Then f.Button4.PerformClick()
@@ -26,11 +15,11 @@ Public Class Unit3Tests
 
     <Fact>
     Sub WholeAnswerIsRightOnlyWhenTheDenominatorIsOne()
-        NextProblemUntil(Function() f.kota2st = "1")
+        NextProblemUntil(f, Function() f.kota2st = "1")
         f.TextBox5.Text = f.kota1st
         f.Button2.PerformClick()
         Assert.Equal("1", f.Label8.Text)
-        NextProblemUntil(Function() f.kota2st <> "1")
+        NextProblemUntil(f, Function() f.kota2st <> "1")
         f.TextBox5.Text = f.kota1st
         f.Button2.PerformClick()
         Assert.Equal("1", f.Label8.Text)
@@ -39,13 +28,13 @@ Public Class Unit3Tests
 
     <Fact>
     Sub FractionAnswerIsRightOnlyForAFractionProblem()
-        NextProblemUntil(Function() f.kota2st <> "1")
+        NextProblemUntil(f, Function() f.kota2st <> "1")
         AnswerAsFraction(f.kota1st, f.kota2st, f.fugofa)
         Assert.Equal("1", f.Label8.Text)
         ' A whole problem right after a fraction one must not take that fraction's denominator
         ' and sign.
         Dim stale As String = f.kota2st, staleSign As Integer = f.fugofa
-        NextProblemUntil(Function()
+        NextProblemUntil(f, Function()
                              If f.monpattern = 1 AndAlso stale <> "1" Then Return True
                              stale = f.kota2st : staleSign = f.fugofa
                              Return False
@@ -56,7 +45,7 @@ Public Class Unit3Tests
 
     <Fact>
     Sub SolutionDrawsTheSteps()
-        NextProblemUntil(Function() True)
+        NextProblemUntil(f, Function() True)
         f.Button6.PerformClick()
         MyProject.Forms.Form33.Button1.PerformClick()
         Assert.True(HasInk(MyProject.Forms.Form33.PictureBox1.Image, 0, 0, 300, 300))

@@ -5,17 +5,6 @@ Public Class Unit5Tests
 
     ReadOnly f As Form51 = MyProject.Forms.Form51
 
-    ''' <summary>
-    ''' Shows new problems, as 次の問題 does, until one fits.
-    ''' </summary>
-    Sub NextProblemUntil(fits As Func(Of Boolean))
-        f.Show()
-        Do
-            f.Button1.Show()
-            f.Button1.PerformClick()
-        Loop Until fits()
-    End Sub
-
     Sub Answer(text As String)
         f.TextBox5.Text = text
         f.Button2.PerformClick()
@@ -24,11 +13,11 @@ Public Class Unit5Tests
     <Fact>
     Sub EveryKindIsGradedInBothTermOrders()
         For kind As Integer = 1 To 4
-            NextProblemUntil(Function() f.monpattern = kind)
+            NextProblemUntil(f, Function() f.monpattern = kind)
             Answer(f.kota1st)
-            NextProblemUntil(Function() f.monpattern = kind)
+            NextProblemUntil(f, Function() f.monpattern = kind)
             Answer(f.kota2st)
-            NextProblemUntil(Function() f.monpattern = kind)
+            NextProblemUntil(f, Function() f.monpattern = kind)
             Answer("1" & f.kota1st)
         Next
         Assert.Equal("8", f.Label8.Text)
@@ -38,7 +27,7 @@ Public Class Unit5Tests
     <Fact>
     Sub OneTermAnswerDoesNotTakeTheLastProblemsOtherOrder()
         Dim last As String = Nothing
-        NextProblemUntil(Function()
+        NextProblemUntil(f, Function()
                              If f.monpattern = 3 AndAlso f.ba1 = f.ba2 AndAlso last IsNot Nothing AndAlso last <> f.kota1st Then Return True
                              last = f.kota2st
                              Return False
@@ -49,7 +38,7 @@ Public Class Unit5Tests
 
     <Fact>
     Sub SolutionDrawsTheSteps()
-        NextProblemUntil(Function() True)
+        NextProblemUntil(f, Function() True)
         f.Button6.PerformClick()
         MyProject.Forms.Form53.Button1.PerformClick()
         Assert.True(HasInk(MyProject.Forms.Form53.PictureBox1.Image, 0, 0, 300, 200))

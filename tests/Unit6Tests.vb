@@ -5,23 +5,12 @@ Public Class Unit6Tests
 
     ReadOnly f As Form61 = MyProject.Forms.Form61
 
-    ''' <summary>
-    ''' Shows new problems, as 次の問題 does, until one fits.
-    ''' </summary>
-    Sub NextProblemUntil(fits As Func(Of Boolean))
-        f.Show()
-        Do
-            f.Button1.Show()
-            f.Button1.PerformClick()
-        Loop Until fits()
-    End Sub
-
     <Fact>
     Sub PositiveAndNegativeAnswersCanBeTypedAndAreRight()
-        NextProblemUntil(Function() f.naka > 0)
+        NextProblemUntil(f, Function() f.naka > 0)
         Type(f.TextBox5, f.naka.ToString)
         f.Button2.PerformClick()
-        NextProblemUntil(Function() f.naka < 0)
+        NextProblemUntil(f, Function() f.naka < 0)
         Type(f.TextBox5, f.naka.ToString)
         f.Button2.PerformClick()
         Assert.Equal("2", f.Label8.Text)
@@ -29,7 +18,7 @@ Public Class Unit6Tests
 
     <Fact>
     Sub SolutionDrawsTheSteps()
-        NextProblemUntil(Function() True)
+        NextProblemUntil(f, Function() True)
         f.Button6.PerformClick()
         Dim s = MyProject.Forms.Form63
         s.Button1.PerformClick()
