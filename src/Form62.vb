@@ -1,5 +1,6 @@
 ''' <summary>
-''' The record sheet: the drill stamps each problem into a 3 × 10 grid of its PictureBox1.
+''' The record sheet of Form61, laid out as Form22.
 ''' </summary>
 Public Class Form62
+    Inherits Form22
 End Class
