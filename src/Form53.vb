@@ -197,7 +197,7 @@ Public Class Form53
                     myou3 = ruto(myou2 + 50, 0, b3) + myou2 + 50
                     ggb.DrawString(fu2 + f2, fnbig, Brushes.Black, myou3, 0)
                     myou4 = ruto(myou3 + f2.Length * 27 + 35, 0, b2) + myou3 + f2.Length * 27 + 30
-                    ggb.DrawString("×" + f2, fnbig, Brushes.Black, myou4, 0)
+                    ggb.DrawString("×", fnbig, Brushes.Black, myou4, 0)
                     ruto(myou4 + 50, 0, b3)
                     gg.DrawImage(rutovas, 0, 70, 350, 250)
 

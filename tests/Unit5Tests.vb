@@ -43,4 +43,27 @@ Public Class Unit5Tests
         MyProject.Forms.Form53.Button1.PerformClick()
         Assert.True(HasInk(MyProject.Forms.Form53.PictureBox1.Image, 0, 0, 300, 200))
     End Sub
+
+    ''' <summary>
+    ''' Row 2 of (a√b±c√d)×√e with b ≠ d: a new c changes that row only where c stands, before √d.
+    ''' </summary>
+    <Fact>
+    Sub SolutionShowsTheSecondCoefficientOnce()
+        NextProblemUntil(f, Function() f.monpattern = 3 AndAlso f.ba1 <> f.ba2 AndAlso f.f2.Length = 1)
+        Dim rows As New List(Of Bitmap)
+        For Each c In {f.f2, If(f.f2 = "2", "3", "2")}
+            f.f2 = c
+            Dim solution As New Form53
+            solution.Show()
+            solution.Button1.PerformClick()
+            rows.Add(New Bitmap(solution.canvas))
+        Next
+        Dim changed As New List(Of Integer)
+        For x As Integer = 0 To 519
+            For y As Integer = 70 To 124
+                If rows(0).GetPixel(x, y) <> rows(1).GetPixel(x, y) Then changed.Add(x) : Exit For
+            Next
+        Next
+        Assert.InRange(changed.Last() - changed.First(), 0, 36)
+    End Sub
 End Class
