@@ -55,13 +55,13 @@ Public Class Form21
         End If
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        ' Thirty problems fill three columns of ten rows on the summary sheet; from the 31st on,
-        ' Form24 is shown and no problem is generated.
-        If monsu > 30 Then Form24.Show() : Form24.BringToFront() : Exit Sub
         ' monsu only advances in reportmondai after grading; when the solution was opened without
         ' grading, the sheet slot is moved on here so the next problem does not overwrite it.
         If Not kaitohan And kaisetu Then monsu += 1
         kaitohan = False : kaisetu = False
+        ' Thirty problems fill three columns of ten rows on the summary sheet; from the 31st on,
+        ' Form24 is shown and no problem is generated.
+        If monsu > 30 Then Form24.Show() : Form24.BringToFront() : Exit Sub
 
         han = True : Button2.Show() : Label6.Text = (Integer.Parse(Label6.Text) + 1).ToString : TextBox5.Text = ""
         Button1.Text = "次の問題" : Button1.Hide() : Form23.Close()
@@ -195,8 +195,10 @@ Public Class Form21
             Dim BmpB1 As Bitmap   '画像のクローン
             BmpB1 = New Bitmap(Form22.PictureBox1.Image)
             gg2.DrawImage(BmpB1, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
+            BmpB1.Dispose()
         End If
         gg2.DrawImage(PBbi, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose() : PBbi.Dispose()
         Form22.PictureBox1.Image = canvasall
     End Sub
     Sub reportmondai()
@@ -210,8 +212,10 @@ Public Class Form21
             Dim BmpB1 As Bitmap   '画像のクローン
             BmpB1 = New Bitmap(Form22.PictureBox1.Image)
             gg2.DrawImage(BmpB1, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
+            BmpB1.Dispose()
         End If
         gg2.DrawImage(PBbi, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose() : PBbi.Dispose()
         Form22.PictureBox1.Image = canvasall
         monsu += 1
     End Sub
@@ -238,8 +242,8 @@ Public Class Form21
         Dim num As Integer
         Dim penmaru As New Pen(Color.Black, 5)
         If uekai = 3 Then
-            ' An empty answer leaves the problem open without scoring it.
-            If TextBox5.Text = "" Then Button1.Hide() : Button2.Show() : Exit Sub
+            ' An empty answer leaves the problem open without scoring it, and Enter able to grade it.
+            If TextBox5.Text = "" Then Button1.Hide() : Button2.Show() : han = True : Exit Sub
             ' Grading is an exact string match, so "3√2" passes but "+3√2", "3 √2" or an
             ' unsimplified "√18" do not.
             If kota1st = TextBox5.Text Then gg2.FillRectangle(Brushes.LightCyan, 450, 0, 380, 130) : Call kaitogosei() : Button1.Focus() : Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString Else gg2.FillRectangle(Brushes.Yellow, 450, 0, 380, 130) : Call kaitogomati() : Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString : If CheckBox1.Checked Then Form23.Show() : Form23.Focus()
@@ -265,10 +269,12 @@ Public Class Form21
                 gg2.DrawString(t, fnt, Brushes.Black, sx1, 40)
             End If
         End If
+        gg2.Dispose()
         PictureBox1.Image = bm3
         PictureBox1.BringToFront()
-        ' Marks the problem as graded so the next click does not advance monsu a second time.
-        kaitohan = True
+        ' Marks the problem as graded so the next click does not advance monsu a second time, and
+        ' Enter does not grade it again.
+        kaitohan = True : han = False
         Call reportmondai()
     End Sub
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown
@@ -338,7 +344,7 @@ Public Class Form21
     End Sub
 
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter And han Then
             Call kurikaito()
         End If
     End Sub

@@ -38,6 +38,7 @@ Public Class Form23
         ' Stretched to 300x60 inside a 214x57 bitmap, so only the top-left 214x57 of the scaled
         ' image is kept.
         g13.DrawImage(imga, 0, 0, 300, 60)
+        imga.Dispose()
         PictureBox2.Image = img13
 
         Label1.Text = ""

@@ -90,14 +90,6 @@ Public Class Form31
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        ' The record sheet holds 30 slots in three columns of ten, so no exercise is made after
-        ' the thirtieth.
-        If monsu > 30 Then
-            Form34.Show()
-            Form34.BringToFront()
-            Exit Sub
-        End If
-
         ' reportmondai never counted an exercise whose solution was viewed but never checked. Its
         ' slot is passed over here so the next exercise does not draw over it.
         If kaitohan = False And kaisetu = True Then
@@ -105,6 +97,13 @@ Public Class Form31
         End If
         kaitohan = False
         kaisetu = False
+        ' The record sheet holds 30 slots in three columns of ten, so no exercise is made after
+        ' the thirtieth.
+        If monsu > 30 Then
+            Form34.Show()
+            Form34.BringToFront()
+            Exit Sub
+        End If
 
         Dim tux, tuy, zuu, hofug As Integer
         Dim hafug As Integer
@@ -669,8 +668,11 @@ Public Class Form31
         If Form32.PictureBox1.Image IsNot Nothing Then
             Dim gaiketa As New Bitmap(Form32.PictureBox1.Image)
             gaiguraf.DrawImage(gaiketa, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
+            gaiketa.Dispose()
         End If
         gaiguraf.DrawImage(gaittt, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gaiguraf.Dispose()
+        gaittt.Dispose()
         Form32.PictureBox1.Image = canvasall
     End Sub
 
@@ -697,8 +699,11 @@ Public Class Form31
         If Form32.PictureBox1.Image IsNot Nothing Then
             Dim gaiketa As New Bitmap(Form32.PictureBox1.Image)
             gaiguraf.DrawImage(gaiketa, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
+            gaiketa.Dispose()
         End If
         gaiguraf.DrawImage(gaittt, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gaiguraf.Dispose()
+        gaittt.Dispose()
         Form32.PictureBox1.Image = canvasall
 
         ' This moves to the next slot only after the marked exercise is drawn. kurikaito sets
@@ -747,6 +752,7 @@ Public Class Form31
             If TextBox5.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
 
@@ -774,6 +780,7 @@ Public Class Form31
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' A fraction answer is right only when the numerator, denominator and sign all match
@@ -854,16 +861,19 @@ Public Class Form31
                 g.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + iti2 + juu, 70)
             End If
         End If
+        g.Dispose()
         PictureBox1.Image = kaitoimage
         PictureBox1.BringToFront()
         kaitohan = True
+        han = False
 
         reportmondai()
     End Sub
 
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown
-        ' han is cleared on the first Enter and set again only by Button1_Click. A second Enter
-        ' therefore moves focus to Button1 instead of checking the same answer twice.
+        ' han is cleared once an answer is checked, by Enter or by the button, and set again by
+        ' Button1_Click or an empty answer. A second Enter therefore moves focus to Button1
+        ' instead of checking the same answer twice.
         If e.KeyCode = Keys.Enter Then
             If han = False Then
                 Button1.Focus()
@@ -1105,7 +1115,7 @@ Public Class Form31
     End Sub
 
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter And han Then
             kurikaito()
         End If
     End Sub

@@ -53,6 +53,7 @@ Public Class Form33
         Dim mm As New Bitmap(Form31.PictureBox1.Image)
         g13.InterpolationMode = InterpolationMode.HighQualityBicubic
         g13.DrawImage(mm, 0, 0, 300, 60)
+        mm.Dispose()
         PictureBox2.Image = img13
         Label1.Text = ""
         Label2.Text = ""
@@ -255,6 +256,7 @@ Public Class Form33
                     Else
                         fugofuku = "(" + (fa1 * kota2).ToString() + "+" + ffa2.ToString + ")"
                     End If
+                    ggb.FillRectangle(Brushes.White, 0, 0, 600, 160)
                     itix = rutobun4(0, 0, fugofuku, kota2.ToString, b1st)
                     gg.DrawImage(rutovas, 0, 140, 350, 250)
                     Label3.Text = "="
@@ -519,8 +521,8 @@ Public Class Form33
             g.DrawString(ssn, fnbig, Brushes.Black, 38, 0)
 
             If sisu > 1 Then
-                a1 = 7
-                g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + a1, 6)
+                a1 = 21
+                g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
             Else
                 a1 = 0
             End If
@@ -935,7 +937,7 @@ Public Class Form33
                     a1 = (27 * ssn.Length + 38 + a4 + 60) / 2
                     gb.DrawString("√", fnbig, Brushes.Black, a1, 0)
                     gb.DrawString(ssn, fnbig, Brushes.Black, 35 + a1, 1)
-                    gb.DrawLine(rutopen, 8 + a3 + 75 + a1, 5, a3 + ssn.Length * 27 + 75 + 20, 5)
+                    gb.DrawLine(rutopen, 8 + a3 + 35 + a1, 5, a3 + ssn.Length * 27 + 35 + 20 + a1, 5)
 
                 End If
 

@@ -52,6 +52,13 @@ Module Ui
     End Sub
 
     ''' <summary>
+    ''' Presses a key in a control, as far as its KeyDown handlers go.
+    ''' </summary>
+    Sub Press(control As Control, key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {New KeyEventArgs(key)})
+    End Sub
+
+    ''' <summary>
     ''' True when the rectangle holds an opaque dark pixel: something is drawn there.
     ''' </summary>
     Function HasInk(image As Image, x As Integer, y As Integer, width As Integer, height As Integer) As Boolean

@@ -19,6 +19,19 @@ Public Class Unit2Tests
     End Sub
 
     <Fact>
+    Sub EnterOnTheNextProblemButtonDoesNotGradeAgain()
+        Dim f = MyProject.Forms.Form21
+        f.Show()
+        f.Button1.PerformClick()
+        f.TextBox5.Text = f.kota1st
+        Press(f.TextBox5, Keys.Enter)
+        Press(f.Button1, Keys.Enter)
+        Assert.Equal("1", f.Label8.Text)
+        Assert.Equal("0", f.Label13.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
     Sub WrongAnswerCountsAndEmptyAnswerDoesNot()
         Dim f = MyProject.Forms.Form21
         f.Show()

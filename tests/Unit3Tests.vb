@@ -50,4 +50,16 @@ Public Class Unit3Tests
         MyProject.Forms.Form33.Button1.PerformClick()
         Assert.True(HasInk(MyProject.Forms.Form33.PictureBox1.Image, 0, 0, 300, 300))
     End Sub
+
+    ''' <summary>
+    ''' In a√b±1/√b with a two-digit b, the first step's numerator √b has its bar over all of b.
+    ''' </summary>
+    <Fact>
+    Sub SolutionBarsTheWholeNumeratorRoot()
+        NextProblemUntil(f, Function() f.monpattern = 2 AndAlso f.f2 = "1" AndAlso f.b1.Length = 2)
+        f.Button6.PerformClick()
+        MyProject.Forms.Form33.Button1.PerformClick()
+        Dim topRow = Enumerable.Range(0, 350).Count(Function(x) HasInk(MyProject.Forms.Form33.PictureBox1.Image, x, 0, 1, 8))
+        Assert.InRange(topRow, 30, 350)
+    End Sub
 End Class
