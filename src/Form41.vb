@@ -100,8 +100,8 @@ Public Class Form41
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Slots are laid out for 30 problems. After that, Form44 is shown instead of a new
-        ' problem.
-        If monsu > 30 Then
+        ' problem; the 30th slot is also taken when its solution was shown without a check.
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
             Form44.Show()
             Form44.BringToFront()
         Else
@@ -638,11 +638,14 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         If Form42.PictureBox1.Image IsNot Nothing Then
             Dim Canvasa As New Bitmap(Form42.PictureBox1.Image)
             g.DrawImage(Canvasa, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
+            Canvasa.Dispose()
         End If
 
         ' The 800×130 problem image is scaled into 200×50 on a 250×50 grid. The bicubic mode set
         ' above keeps the reduced text readable.
         g.DrawImage(canvas, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        g.Dispose()
+        canvas.Dispose()
         Form42.PictureBox1.Image = canvasall
 
 
@@ -667,9 +670,12 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         If Form42.PictureBox1.Image IsNot Nothing Then
             Dim Canvasa As New Bitmap(Form42.PictureBox1.Image)
             g.DrawImage(Canvasa, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
+            Canvasa.Dispose()
         End If
 
         g.DrawImage(canvas, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        g.Dispose()
+        canvas.Dispose()
         Form42.PictureBox1.Image = canvasall
         ' Only a checked problem advances the slot counter.
         monsu = monsu + 1
@@ -719,6 +725,9 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
             If TextBox5.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
+                g.Dispose()
+                rutopen5.Dispose()
                 Exit Sub
             End If
             ' In integer mode the answer is the first box followed by the second, and the second
@@ -753,6 +762,9 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
+                g.Dispose()
+                rutopen5.Dispose()
                 Exit Sub
             End If
             '"3，5/4"だと1/2になることがあるので，このような場合は除外する
@@ -917,12 +929,15 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
             g.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + f3, 70)
         End If
 
+        g.Dispose()
+        rutopen5.Dispose()
         PictureBox1.Image = canvas
         PictureBox1.BringToFront()
 
         ' Marks the problem as checked, so the next problem does not advance the record slot a
-        ' second time.
+        ' second time, and Enter does not check it again.
         kaitohan = True
+        han = False
         ' Overwrites this problem's slot with the marked image and advances the slot counter.
         Call reportmondai()
     End Sub
@@ -992,10 +1007,10 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
     End Sub
 
     ''' <summary>
-    ''' Enter on Button1 also runs the check.
+    ''' Enter on Button1 also runs the check, while the problem is not yet checked.
     ''' </summary>
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter And han Then
             Call kurikaito()
         End If
     End Sub
@@ -1535,7 +1550,8 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
     End Sub
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown
         If e.KeyCode = Keys.Enter Then
-            ' han lets Enter check only once per problem. A second Enter moves focus to Button1.
+            ' han lets Enter check only once per problem, or after an empty answer. A second Enter
+            ' moves focus to Button1.
             If han = True Then
                 han = False
                 Call kurikaito()

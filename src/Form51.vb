@@ -107,13 +107,6 @@ Public Class Form51
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
-        ' monsu is the log slot. The log holds 3 columns of 10, so no question is built after 30
-        ' slots.
-        If monsu > 30 Then
-            Form54.Show()
-            Form54.BringToFront()
-            Exit Sub
-        End If
         ' A question whose explanation was opened but never graded did not advance monsu in
         ' reportmondai. It is advanced here so that question keeps its log slot.
         If kaitohan = False And kaisetu Then
@@ -121,6 +114,13 @@ Public Class Form51
         End If
         kaitohan = False
         kaisetu = False
+        ' monsu is the log slot. The log holds 3 columns of 10, so no question is built after 30
+        ' slots.
+        If monsu > 30 Then
+            Form54.Show()
+            Form54.BringToFront()
+            Exit Sub
+        End If
         han = True    '正誤判定用変数　ＴｒｕｅからＦａｌｓｅに
         Button2.Show()
         ' Counts questions shown, graded or not; the success rate divides by this.
@@ -593,6 +593,7 @@ Public Class Form51
         g.DrawString("解答クリック", fn, Brushes.DimGray, 10, 65)
         g.Dispose()
         fn.Dispose()
+        If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
         PictureBox3.Image = kai
     End Sub
     Sub kaitogosei()
@@ -604,6 +605,7 @@ Public Class Form51
         g.DrawString("正解", fn, Brushes.Violet, 16, 36)
         g.Dispose()
         fn.Dispose()
+        If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
         PictureBox3.Image = kai
     End Sub
     Sub kaitogomati()
@@ -617,6 +619,7 @@ Public Class Form51
         g.DrawString("間違い", fn, Brushes.Gray, 16, 39)
         g.Dispose()
         fn.Dispose()
+        If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
         PictureBox3.Image = kai
     End Sub
     Sub tokikata()
@@ -629,6 +632,7 @@ Public Class Form51
         g.DrawString("　クリック", fn, Brushes.DimGray, 20, 65)
         g.Dispose()
         fn.Dispose()
+        If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
         PictureBox3.Image = kai
     End Sub
 
@@ -651,10 +655,13 @@ Public Class Form51
             Dim q6 As New Bitmap(Form52.PictureBox1.Image)
 
             gq1.DrawImage(q6, 0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
+            q6.Dispose()
         End If
 
         ' The 787×130 problem picture is scaled into a 200×50 thumbnail.
         gq1.DrawImage(mon, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gq1.Dispose()
+        mon.Dispose()
 
         Form52.PictureBox1.Image = canvasall
     End Sub
@@ -676,10 +683,13 @@ Public Class Form51
             Dim q6 As New Bitmap(Form52.PictureBox1.Image)
 
             gq1.DrawImage(q6, 0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
+            q6.Dispose()
         End If
 
 
         gq1.DrawImage(mon, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gq1.Dispose()
+        mon.Dispose()
         Form52.PictureBox1.Image = canvasall
         monsu = monsu + 1
     End Sub
@@ -719,6 +729,9 @@ Public Class Form51
             If TextBox5.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
+                gp.Dispose()
+                pn.Dispose()
                 Exit Sub
             End If
             ' Exact string match on both boxes joined. Sign, "√" and digit order must match
@@ -813,9 +826,12 @@ Public Class Form51
             End If
         End If
 
+        gp.Dispose()
+        pn.Dispose()
         PictureBox1.Image = pic
         PictureBox1.BringToFront()
         kaitohan = True
+        han = False
         reportmondai()
     End Sub
 
@@ -858,7 +874,7 @@ Public Class Form51
     End Sub
 
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
-        If e.KeyCode = Keys.Enter Then kurikaito()
+        If e.KeyCode = Keys.Enter And han Then kurikaito()
 
     End Sub
     ''' <summary>
@@ -1033,7 +1049,8 @@ Public Class Form51
 
     Private Sub TextBox5_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles TextBox5.KeyDown
         If e.KeyCode = Keys.Enter Then
-            ' han allows one grading per question; a second Enter only moves focus to Button1.
+            ' han allows one grading per question, by Enter or the button; a second Enter only moves
+            ' focus to Button1. An empty answer sets it again.
             If han = False Then '正誤判定が１回だけ
                 Button1.Focus()
                 Exit Sub

@@ -48,6 +48,7 @@ Public Class Form53
         ' The target is 300×60 but img13 is 214×57, so the right 86 px and bottom 3 px of the
         ' scaled problem image fall outside it.
         g13.DrawImage(rbm, 0, 0, 300, 60)
+        rbm.Dispose()
         PictureBox2.Image = img13
         ' The designer fills these labels with "=" for layout only. They are blanked here so each
         ' pattern shows "=" only beside the rows it actually draws.
@@ -314,6 +315,8 @@ Public Class Form53
         g.DrawImage(rutovas, 5, 5, 150, 220)
         g.FillRectangle(Brushes.Blue, 135, 0, 140, 60)
         ggb.FillRectangle(Brushes.White, 0, 0, 450, 100)
+        g.Dispose()
+        mg.Dispose()
 
     End Sub
     ''' <summary>
@@ -433,8 +436,8 @@ Public Class Form53
         Dim s As String
 
         If sisu > 1 Then
-            chi = 7
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + chi, 6)
+            chi = 21
+            g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
         Else
             chi = 0
         End If
@@ -812,7 +815,7 @@ Public Class Form53
                 naka = (27 * ssn.Length + 38 + kao2 + 60) / 2
                 gb.DrawString("√", fnbig, Brushes.Black, naka, 0)
                 gb.DrawString(ssn, fnbig, Brushes.Black, 35 + naka, 1)
-                gb.DrawLine(rutopen, 8 + kao + 75 + naka, 5, kao + ssn.Length * 27 + 75 + 20, 5)
+                gb.DrawLine(rutopen, 8 + kao + 35 + naka, 5, kao + ssn.Length * 27 + 35 + 20 + naka, 5)
 
             End If
         Else

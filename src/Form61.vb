@@ -92,8 +92,9 @@ Public Class Form61
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' The record sheet has three columns of ten slots. Past 30 problems, Form64 is shown
-        ' instead of a new problem.
-        If monsu > 30 Then
+        ' instead of a new problem; the 30th slot is also taken when its solution was opened
+        ' without marking.
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
             Form64.Show()
             Form64.BringToFront()
         Else
@@ -579,8 +580,11 @@ Public Class Form61
         If Form62.PictureBox1.Image Is Nothing = False Then
             Dim cutcutb2 As New Bitmap(Form62.PictureBox1.Image)
             g.DrawImage(cutcutb2, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
+            cutcutb2.Dispose()
         End If
         g.DrawImage(cutcutbmp, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        g.Dispose()
+        cutcutbmp.Dispose()
 
         Form62.PictureBox1.Image = canvasall
     End Sub
@@ -608,8 +612,11 @@ Public Class Form61
         If Form62.PictureBox1.Image Is Nothing = False Then
             Dim cutcutb2 As New Bitmap(Form62.PictureBox1.Image)
             g.DrawImage(cutcutb2, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
+            cutcutb2.Dispose()
         End If
         g.DrawImage(cutcutbmp, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        g.Dispose()
+        cutcutbmp.Dispose()
 
         Form62.PictureBox1.Image = canvasall
 
@@ -654,6 +661,9 @@ Public Class Form61
             If TextBox5.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
+                gf.Dispose()
+                penb4.Dispose()
                 Exit Sub
             End If
 
@@ -755,10 +765,13 @@ Public Class Form61
 
         End If
         ' kaitohan = True tells the next Button1 click that reportmondai has already advanced
-        ' monsu.
+        ' monsu, and han = False keeps Enter from marking it again.
+        gf.Dispose()
+        penb4.Dispose()
         PictureBox1.Image = cutcutbmp
         PictureBox1.BringToFront()
         kaitohan = True
+        han = False
         reportmondai()
     End Sub
 
@@ -780,7 +793,7 @@ Public Class Form61
 
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
 
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter And han Then
             kurikaito()
         End If
     End Sub
@@ -1020,8 +1033,8 @@ Public Class Form61
 
     End Sub
     ''' <summary>
-    ''' han is set for each new problem and cleared by the first Enter, so a second Enter only moves
-    ''' focus to Button1 and cannot mark twice.
+    ''' han is set for each new problem and cleared once it is marked, by Enter or the button, so a
+    ''' second Enter only moves focus to Button1 and cannot mark twice. An empty answer sets it again.
     ''' </summary>
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown
 

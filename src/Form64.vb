@@ -1,5 +1,5 @@
 Public Class Form64
-    Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Declare Function timeGetTime Lib "winmm.dll" () As Integer
     ''' <summary>
     ''' DoEvents lets the form repaint each fade step while waittime milliseconds pass.
     ''' </summary>
@@ -60,6 +60,8 @@ Public Class Form64
 
         bmp2.Dispose()
         g2.Dispose()
+        g1.Dispose()
+        imgAttr.Dispose()
 
         Dim result As DialogResult = MessageBox.Show("・続ける時は，「はい」を" & vbLf &
     "　ただし，記録は消去されます。" & vbLf & vbLf &

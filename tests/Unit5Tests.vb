@@ -25,6 +25,15 @@ Public Class Unit5Tests
     End Sub
 
     <Fact>
+    Sub EnterAfterTheAnswerButtonDoesNotGradeAgain()
+        NextProblemUntil(f, Function() True)
+        Answer(f.kota1st)
+        Press(f.TextBox5, Keys.Enter)
+        Assert.Equal("1", f.Label8.Text)
+        Assert.Equal("0", f.Label13.Text)
+    End Sub
+
+    <Fact>
     Sub OneTermAnswerDoesNotTakeTheLastProblemsOtherOrder()
         Dim last As String = Nothing
         NextProblemUntil(f, Function()
