@@ -98,6 +98,8 @@ Public Class Form17
         ichix = ruto(ichix + ichix2 + 150, 0, "a+b") + ichix + ichix2 + 150
         ggb.DrawString("は成り立たない。", fnbig, Brushes.Black, ichix + 100, 0)
         gbb.DrawImage(rutovas, 0, 440, 350, 200)
+        gbb.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = bb
     End Sub
     '普通の分割
@@ -128,7 +130,8 @@ Public Class Form17
         sumic = 38 + 27 * lsn.Length + 17 + 20 + ichif
         g.DrawString(")", fnbig, Brushes.Black, sumic, 0)
         gb.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-        gb.DrawImage(mgaa, 0, 0, 350, 160)
+        gb.FillRectangle(Brushes.White, 0, 0, 1000, 160)
+        gb.DrawImage(mgaa, New Rectangle(0, 0, 350, 160), New Rectangle(0, 0, 350, 80), GraphicsUnit.Pixel)
         If fugoa = -1 Then
             gb.DrawString("-", fnbig, Brushes.Black, 20, 25)
         End If
@@ -203,7 +206,7 @@ Public Class Form17
         If sisu < 2 Then
             ichi2 = ichi2 + 65
         Else
-            g.DrawString("2", fnsisu, Brushes.Black, ichi2 + 60, 0)
+            g.DrawString(sisu, fnsisu, Brushes.Black, ichi2 + 60, 0)
             ichi2 = ichi2 + 85
         End If
         ggb.DrawImage(mgaa, itix, itiy)
@@ -247,8 +250,8 @@ Public Class Form17
         Dim hs As String
         Dim ichi As Integer
         If sisu > 1 Then
-            ichi = 7
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + ichi, 6)
+            ichi = 21
+            g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
         Else
             ichi = 0
         End If

@@ -404,7 +404,7 @@ Public Class Form21
         g.DrawString(ssn, fnbig, Brushes.Black, 38, 0)
         Dim hako, nsen As Integer
         Dim nsn2 As String
-        If sisu > 1 Then nsen = 7 : g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + nsen, 6) Else nsen = 0
+        If sisu > 1 Then nsen = 21 : g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6) Else nsen = 0
         If nsn = "" Then nsn2 = "" : nsen = -10 Else nsn2 = "×" & nsn
         g.DrawString(nsn2, fnbig, Brushes.Black, 27 * ssn.Length + 38 + nsen, 0)
         g.DrawLine(rutopen, 38, 5, 27 * nsn2.Length + 82 + nsen + 27 * ssn.Length, 5)

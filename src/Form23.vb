@@ -231,10 +231,10 @@ Public Class Form23
         g.FillRectangle(Brushes.White, 0, 0, 350, 80)
         g.DrawString("√", fnbig, Brushes.Black, 0, 0)
         g.DrawString(ssn, fnbig, Brushes.Black, 38, 0)
-        ' Only the literal "2" is drawn as the exponent, whatever sisu is.
+        ' sisu is drawn as the exponent, and the "×" part moves past it.
         If sisu > 1 Then
-            fatai = 7
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + fatai, 6)
+            fatai = 21
+            g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
         Else
             fatai = 0
         End If

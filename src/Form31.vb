@@ -1273,8 +1273,8 @@ Public Class Form31
         g.DrawString(ssn, fnbig, Brushes.Black, 38, 0)
 
         If sisu > 1 Then
-            sis = 7
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + sis, 6)
+            sis = 21
+            g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
         Else
             sis = 0
         End If

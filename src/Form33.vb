@@ -506,7 +506,7 @@ Public Class Form33
     End Function
 
     ''' <summary>
-    ''' Draws √(ssn × nsn) with a small literal "2" after ssn whenever sisu is above 1. An empty nsn
+    ''' Draws √(ssn × nsn) with a small exponent sisu after ssn whenever sisu is above 1. An empty nsn
     ''' drops the "×" and pulls the bar end and returned width back by 10.
     ''' </summary>
     Public Function rutosoto(itix As Integer, itiy As Integer, nsn As String, ssn As String, sisu As Integer) As Integer
@@ -522,7 +522,7 @@ Public Class Form33
 
             If sisu > 1 Then
                 a1 = 21
-                g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
+                g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
             Else
                 a1 = 0
             End If

@@ -1222,7 +1222,7 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
     End Function
     '問題全体の"ルート2"の大きさ
     Public Function rutosoto(itix As Integer, itiy As Integer, nsn As String, ssn As String, sisu As Integer) As Integer
-        ' Draws a √ over ssn, adds an exponent 2 when sisu is above 1, then "×nsn". An empty nsn
+        ' Draws a √ over ssn, adds the exponent sisu when it is above 1, then "×nsn". An empty nsn
         ' drops the "×" part and pulls the width in by 10. An empty ssn draws nothing and returns
         ' 0.
         Dim kazu As Integer
@@ -1235,8 +1235,8 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
             g.DrawString(ssn, fnbig, Brushes.Black, 38, 0)
             Dim yaku2J As Integer
             If sisu > 1 Then
-                yaku2J = 7
-                g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + yaku2J, 6)
+                yaku2J = 21
+                g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
             Else
                 yaku2J = 0
             End If

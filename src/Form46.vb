@@ -55,7 +55,7 @@ Public Class Form46
         ' Only the top 110 rows are cleared here. The fraction functions paint their own white
         ' background up to row 160 before copying.
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
-        ggb.DrawString("a＞0，b＞0とすると", fnbig, Brushes.Black, 0, 0)
+        ggb.DrawString("a＞0，c＞0とすると", fnbig, Brushes.Black, 0, 0)
         ' Scales the 1000×400 canvas to 350×200, which is 0.35 across and 0.5 down, so a 160-row
         ' fraction takes 80 rows in the picture. Later rows are placed 70 apart, so each overlaps
         ' only the blank bottom 10 rows of the one before. The transparent lower part of the
@@ -63,31 +63,31 @@ Public Class Form46
         gp.DrawImage(rutovas, 0, 0, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
-        ' fu = 1 draws the denominator as √(a+c)+√b. Every later step of this handler passes the
+        ' fu = 1 draws the denominator as √(a+c)+√a. Every later step of this handler passes the
         ' same fu, so each draws the matching conjugate.
-        rutobunyuri(0, 0, 1, "c", "a+c", "b")
+        rutobunyuri(0, 0, 1, "c", "a+c", "a")
         gp.DrawImage(rutovas, 0, 30, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ' y = 25 places the "=" midway between the numerator and denominator rows of the fraction
         ' that follows.
         ggb.DrawString("=", fnbig, Brushes.Black, 0, 25)
-        rutobunyurika(50, 0, 1, "c", "a+c", "b")
+        rutobunyurika(50, 0, 1, "c", "a+c", "a")
         gp.DrawImage(rutovas, 0, 100, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ggb.DrawString("=", fnbig, Brushes.Black, 0, 25)
-        rutobunyurikago(50, 0, 1, "c", "a+c", "b")
+        rutobunyurikago(50, 0, 1, "c", "a+c", "a")
         gp.DrawImage(rutovas, 0, 170, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ggb.DrawString("=", fnbig, Brushes.Black, 0, 25)
-        rutobunyurikaen(50, 0, 1, "c", "a+c", "b", "c")
+        rutobunyurikaen(50, 0, 1, "c", "a+c", "a", "c")
         gp.DrawImage(rutovas, 0, 240, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ggb.DrawString("=", fnbig, Brushes.Black, 0, 25)
-        rutobunyurikaenenen(50, 0, 1, "1", "a+c", "b", "1")
+        rutobunyurikaenenen(50, 0, 1, "1", "a+c", "a", "1")
 
         gp.DrawImage(rutovas, 0, 310, 350, 200)
 
@@ -95,11 +95,11 @@ Public Class Form46
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ggb.DrawString("よって，", fnbig, Brushes.Black, 0, 25)
         ' Fraction functions return their drawn width, which is used to place the next symbol.
-        ' With "a+c" (81 px) and "b" (27 px), rutobunyuri returns 114 + 81 + 27 + 43 = 265. The
+        ' With "a+c" (81 px) and "a" (27 px), rutobunyuri returns 114 + 81 + 27 + 43 = 265. The
         ' "=" therefore goes at x = 515 and the result at 545.
-        Dim ggx As Integer = rutobunyuri(250, 0, 1, "c", "a+c", "b") + 250
+        Dim ggx As Integer = rutobunyuri(250, 0, 1, "c", "a+c", "a") + 250
         ggb.DrawString("=", fnbig, Brushes.Black, ggx, 25)
-        rutobunyurikaenenen(ggx + 30, 0, 1, "1", "a+c", "b", "1")
+        rutobunyurikaenenen(ggx + 30, 0, 1, "1", "a+c", "a", "1")
         gp.DrawImage(rutovas, 0, 380, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
@@ -112,6 +112,8 @@ Public Class Form46
         rutobunyurikaenenen(ggx + 30, 0, 1, "1", "5", "2", "1")
         gp.DrawImage(rutovas, 0, 450, 350, 200)
 
+        gp.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = bp
 
     End Sub
@@ -163,7 +165,7 @@ Public Class Form46
             ' Assigning to the function name sets the return value but does not exit. The
             ' remaining lines still run.
             rutobunyurikaen = usnki + 110 + ssnki + 35
-            ' Centres the denominator under the bar. With "a+c", "b" and snd "c" the bar ends at
+            ' Centres the denominator under the bar. With "a+c", "a" and snd "c" the bar ends at
             ' 81 + 110 + 27 + 30 = 248. tix = (248 − 27) / 2 = 110.5, which VB rounds half to
             ' even, giving 110.
             tix = (usnki + 110 + ssnki + 30 - snd.Length * 27) / 2
@@ -215,7 +217,7 @@ Public Class Form46
         ssnki = ssn.Length * 27
         nakadukiki = usnki + 114 + 72
         snKi = sn.Length * 27
-        ' Offset that centres the numerator over the denominator. With "c", "a+c" and "b",
+        ' Offset that centres the numerator over the denominator. With "c", "a+c" and "a",
         ' nakadukiki = 81 + 186 = 267 and tix = (267 + 40 − 27 − 81 − 150) / 2 = 24.5, which
         ' rounds to 24 on assignment. It is clamped at 0 for long numerators.
         tix = (nakadukiki + 40 - snKi - usnki - 150) / 2
@@ -264,8 +266,8 @@ Public Class Form46
         End If
         gb.DrawLine(rutopen, 5, 53, nakadukiki + ssnki + 20 + 45, 53)
         ggb.DrawImage(mgbb, itix, itiy)
-        ' Kekka is never assigned in this function, so the value returned is ssnki + 55. The
-        ' handlers ignore it.
+        ' The width runs to the end of the denominator's (√ssn)², 10 short of the bar's end.
+        Kekka = nakadukiki
         rutobunyurikago = Kekka + ssnki + 45 + 10
 
 
@@ -292,7 +294,7 @@ Public Class Form46
         usnki = usn.Length * 27
         ssnki = ssn.Length * 27
 
-        ' nakadukiki is the x of ")×(√" and Kekka the x of the second ssn. For "a+c" and "b" these
+        ' nakadukiki is the x of ")×(√" and Kekka the x of the second ssn. For "a+c" and "a" these
         ' are 114 + 81 + 27 + 46 = 268 and 268 + 81 + 200 = 549. The return value is then 549 + 27
         ' + 55 = 631.
         nakadukiki = 114 + usnki + ssnki + 33 + 13
@@ -361,7 +363,7 @@ Public Class Form46
 
         usnki = usn.Length * 27
         ssnki = ssn.Length * 27
-        ' Centres sn over the denominator. For "c", "a+c" and "b", tix = (114 + 81 + 27 + 23 − 27)
+        ' Centres sn over the denominator. For "c", "a+c" and "a", tix = (114 + 81 + 27 + 23 − 27)
         ' / 2 = 109.
         tix = (114 + usnki + ssnki + 23 - sn.Length * 27) / 2
 
@@ -466,7 +468,7 @@ Public Class Form46
                 tix = (27 * ssn.Length + 38 + kin2 + 60) / 2
                 gb.DrawString("√", fnbig, Brushes.Black, tix, 0)
                 gb.DrawString(ssn, fnbig, Brushes.Black, 35 + tix, 1)
-                gb.DrawLine(rutopen, 8 + kin + 75 + tix, 5, kin + ssn.Length * 27 + 75 + 20, 5)
+                gb.DrawLine(rutopen, 8 + kin + 35 + tix, 5, kin + ssn.Length * 27 + 35 + 20 + tix, 5)
             End If
         Else
 
@@ -890,10 +892,11 @@ Public Class Form46
         g.DrawString(")", fnbig, Brushes.Black, ikati, 0)
 
 
-        ' The stretch is 0.35 across and 2 down, and bicubic interpolation smooths the enlarged
-        ' glyphs. The mode stays set on gb for later calls.
+        ' The left 350 columns are stretched 2 down only, and bicubic interpolation smooths the
+        ' enlarged glyphs. The mode stays set on gb for later calls.
         gb.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-        gb.DrawImage(mgaa, 0, 0, 350, 160)
+        gb.FillRectangle(Brushes.White, 0, 0, 1000, 160)
+        gb.DrawImage(mgaa, New Rectangle(0, 0, 350, 160), New Rectangle(0, 0, 350, 80), GraphicsUnit.Pixel)
         If fugoa = -1 Then
             gb.DrawString("-", fnbig, Brushes.Black, 20, 25)
 
@@ -947,8 +950,8 @@ Public Class Form46
 
     End Function
     ''' <summary>
-    ''' One-line (√sn1×√sn2), squared when sisu ≥ 2. The exponent is always drawn as "2", whatever
-    ''' sisu is. For "2" and "3" the return value is 251, or 271 with the exponent.
+    ''' One-line (√sn1×√sn2), with the exponent sisu when sisu ≥ 2. For "2" and "3" the return
+    ''' value is 251, or 271 with the exponent.
     ''' </summary>
     Function rutokakko3(itix As Integer, itiy As Integer, sn1 As String, sn2 As String, sisu As Integer) As Integer
         '空白だったら０
@@ -971,7 +974,7 @@ Public Class Form46
         If sisu < 2 Then
             sam = sam + 65
         Else
-            g.DrawString("2", fnsisu, Brushes.Black, sam + 60, 0)
+            g.DrawString(sisu, fnsisu, Brushes.Black, sam + 60, 0)
             sam = sam + 85
         End If
         ggb.DrawImage(mgaa, itix, itiy)
@@ -1021,8 +1024,8 @@ Public Class Form46
 
     End Function
     ''' <summary>
-    ''' One-line √(ssn [²] ×nsn) under a single overline. A sisu above 1 draws "2" as the exponent,
-    ''' not sisu's value. An empty ssn returns 0.
+    ''' One-line √(ssn [²] ×nsn) under a single overline. A sisu above 1 is drawn as the exponent.
+    ''' An empty ssn returns 0.
     ''' </summary>
     Function rutosoto(itix As Integer, itiy As Integer, nsn As String, ssn As String, sisu As Integer) As Integer
         '空白だったら０
@@ -1034,9 +1037,9 @@ Public Class Form46
         Dim nsn2 As String
         Dim nextki As Integer
         If sisu > 1 Then
-            nextki = 7
+            nextki = 21
 
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + nextki, 6)
+            g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
         Else
             nextki = 0
         End If
@@ -1044,9 +1047,9 @@ Public Class Form46
         If nsn = "" Then
             nsn2 = ""
             ' With no nsn, nextki = −10 shortens both the overline and the returned width. This
-            ' overrides the 7 set for the exponent, which has already been drawn. For ssn "3",
+            ' overrides the 21 set for the exponent, which has already been drawn. For ssn "3",
             ' sisu 1 and nsn "" the return value is 38 + 34 − 10 + 27 = 89. With nsn "2" and sisu
-            ' 2 it is 38 + 54 + 34 + 7 + 27 = 160.
+            ' 2 it is 38 + 54 + 34 + 21 + 27 = 174.
             nextki = -10
         Else
             nsn2 = "×" + nsn
@@ -1072,41 +1075,41 @@ Public Class Form46
         gp.FillRectangle(Brushes.White, 0, 0, PictureBox1.Width, PictureBox1.Height)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
-        ggb.DrawString("a＞0，b＞0とすると", fnbig, Brushes.Black, 0, 0)
+        ggb.DrawString("a＞0，c＞0とすると", fnbig, Brushes.Black, 0, 0)
         gp.DrawImage(rutovas, 0, 0, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
-        ' fu = -1 gives the denominator √(a+c)−√b, and the later steps multiply by the conjugate
+        ' fu = -1 gives the denominator √(a+c)−√a, and the later steps multiply by the conjugate
         ' with "+".
-        rutobunyuri(0, 0, -1, "c", "a+c", "b")
+        rutobunyuri(0, 0, -1, "c", "a+c", "a")
         gp.DrawImage(rutovas, 0, 30, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ggb.DrawString("=", fnbig, Brushes.Black, 0, 25)
-        rutobunyurika(50, 0, -1, "c", "a+c", "b")
+        rutobunyurika(50, 0, -1, "c", "a+c", "a")
         gp.DrawImage(rutovas, 0, 100, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ggb.DrawString("=", fnbig, Brushes.Black, 0, 25)
-        rutobunyurikago(50, 0, -1, "c", "a+c", "b")
+        rutobunyurikago(50, 0, -1, "c", "a+c", "a")
         gp.DrawImage(rutovas, 0, 170, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ggb.DrawString("=", fnbig, Brushes.Black, 0, 25)
-        rutobunyurikaen(50, 0, -1, "c", "a+c", "b", "c")
+        rutobunyurikaen(50, 0, -1, "c", "a+c", "a", "c")
 
         gp.DrawImage(rutovas, 0, 240, 350, 200)
 
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ggb.DrawString("=", fnbig, Brushes.Black, 0, 25)
-        rutobunyurikaenenen(50, 0, -1, "1", "a+c", "b", "1")
+        rutobunyurikaenenen(50, 0, -1, "1", "a+c", "a", "1")
         gp.DrawImage(rutovas, 0, 310, 350, 200)
         'よって
         ggb.FillRectangle(Brushes.White, 0, 0, 1000, 110)
         ggb.DrawString("よって，", fnbig, Brushes.Black, 0, 25)
-        Dim ggx As Integer = rutobunyuri(250, 0, -1, "c", "a+c", "b") + 250
+        Dim ggx As Integer = rutobunyuri(250, 0, -1, "c", "a+c", "a") + 250
         ggb.DrawString("=", fnbig, Brushes.Black, ggx, 25)
-        rutobunyurikaenenen(ggx + 30, 0, -1, "1", "a+c", "b", "1")
+        rutobunyurikaenenen(ggx + 30, 0, -1, "1", "a+c", "a", "1")
         gp.DrawImage(rutovas, 0, 380, 350, 200)
 
 
@@ -1120,6 +1123,8 @@ Public Class Form46
         gp.DrawImage(rutovas, 0, 450, 350, 200)
 
 
+        gp.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = bp
 
     End Sub

@@ -948,8 +948,8 @@ Public Class Form51
         Dim sn3 As String
         Dim ix As Integer
         If sisu > 1 Then
-            ix = 7
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + ix, 6)
+            ix = 21
+            g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
         Else
             ix = 0
         End If

@@ -437,7 +437,7 @@ Public Class Form53
 
         If sisu > 1 Then
             chi = 21
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
+            g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
         Else
             chi = 0
         End If

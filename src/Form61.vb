@@ -899,9 +899,9 @@ Public Class Form61
 
 
         If sisu > 1 Then
-            sib = 7
+            sib = 21
 
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * ssn.Length + 38 + sib, 6)
+            g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
         Else
             sib = 0
         End If

@@ -17,6 +17,19 @@ Public Class MenuTests
         Assert.NotNull(forms.Form46.PictureBox1.Image)
     End Sub
 
+    ''' <summary>
+    ''' 説明1 rationalises c/(√(a+c)+√a), whose denominator becomes (a+c)-a = c and cancels. Its second
+    ''' radicand is drawn as an "a": a letter body with nothing above it, where a "b" has its stem.
+    ''' </summary>
+    <Fact>
+    Sub RationalisingExplanationTakesTheSameLetterFromBothRoots()
+        Dim f = MyProject.Forms.Form46
+        f.Show()
+        f.Button1.PerformClick()
+        Assert.True(HasInk(f.PictureBox1.Image, 73, 70, 10, 8))
+        Assert.False(HasInk(f.PictureBox1.Image, 73, 63, 10, 3))
+    End Sub
+
     <Fact>
     Sub MenuOpensEveryDrillWithItsTitleWindow()
         Dim forms = MyProject.Forms
