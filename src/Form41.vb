@@ -99,19 +99,19 @@ Public Class Form41
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        ' If the solution was shown without a check, the slot keeps the bare problem and the
+        ' count moves on to the next slot. After a check, reportmondai has already moved it.
+        If kaitohan = False And kaisetu = True Then
+            monsu = monsu + 1
+        End If
+        kaitohan = False
+        kaisetu = False
         ' Slots are laid out for 30 problems. After that, Form44 is shown instead of a new
-        ' problem; the 30th slot is also taken when its solution was shown without a check.
-        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+        ' problem.
+        If monsu > 30 Then
             Form44.Show()
             Form44.BringToFront()
         Else
-            ' If the solution was shown without a check, the slot keeps the bare problem and the
-            ' count moves on to the next slot. After a check, reportmondai has already moved it.
-            If kaitohan = False And kaisetu = True Then
-                monsu = monsu + 1
-            End If
-            kaitohan = False
-            kaisetu = False
             han = True
             Button2.Show()
 

@@ -91,21 +91,20 @@ Public Class Form61
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        ' This parses as (kaitohan = True) = False. monsu advances only when the solution was
+        ' opened without marking, because reportmondai, which normally advances it, never ran
+        ' on that path.
+        If kaitohan = True = False And kaisetu = True Then
+            monsu = monsu + 1
+        End If
+        kaitohan = False
+        kaisetu = False
         ' The record sheet has three columns of ten slots. Past 30 problems, Form64 is shown
-        ' instead of a new problem; the 30th slot is also taken when its solution was opened
-        ' without marking.
-        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+        ' instead of a new problem.
+        If monsu > 30 Then
             Form64.Show()
             Form64.BringToFront()
         Else
-            ' This parses as (kaitohan = True) = False. monsu advances only when the solution was
-            ' opened without marking, because reportmondai, which normally advances it, never ran
-            ' on that path.
-            If kaitohan = True = False And kaisetu = True Then
-                monsu = monsu + 1
-            End If
-            kaitohan = False
-            kaisetu = False
             han = True
             Button2.Show()
             ' The problem count goes up when a problem is shown, not when it is marked. This keeps
