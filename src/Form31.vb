@@ -247,8 +247,13 @@ Public Class Form31
                 If kota1 = 0 Then
                     kota1st = "0"
                 End If
-                ' Pattern 1's answers are whole.
+                ' Pattern 1's answers are whole, and their sign is the sign of kota1.
                 kota2st = "1"
+                If kota1 < 0 Then
+                    fugofa = -1
+                Else
+                    fugofa = 1
+                End If
 
 
                 ggb.FillRectangle(Brushes.White, 0, 0, 610, 130)
