@@ -29,7 +29,7 @@ Public Class Form13
     Dim sosu(26) As Integer
     Dim rnd As New Random
     Dim fatai As Integer
-    Private Sub Form43_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Form13_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Form11's picture must already hold an image when this form loads.
         Dim canv As Image = Form11.PictureBox1.Image
         Dim rutoimg As New Bitmap(canv)

@@ -158,7 +158,7 @@ Public Class Form17
         ggb.DrawImage(mgbb, itix, itiy)
         Return sumic
     End Function
-    Private Sub Form14_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Form17_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The heading is drawn once on load, and its band is scaled to 400x300 for PictureBox2.
         Dim bb2 As New Bitmap(450, 500) '450x500
         Dim gbb2 As Graphics = Graphics.FromImage(bb2)
