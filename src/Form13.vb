@@ -157,22 +157,22 @@ Public Class Form13
         Dim sn2 As Integer = countchar(sn, "＋")
 
         Dim sst As String
-        Dim fkot As Integer
+        Dim hosei As Integer
         If fugo = -1 Then
             sst = "(" + "-" + sn + ")"
-            fkot = -4
+            hosei = -4
         Else
             sst = sn
-            fkot = 14
+            hosei = 14
         End If
 
         g.FillRectangle(Brushes.White, 0, 0, 350, 80)
         g.DrawString("√", fnbig, Brushes.Black, 0, 0)
         g.DrawString(sst, fnbig, Brushes.Black, 38, 0)
-        g.DrawString("2", fnsisu, Brushes.Black, 27 * sst.Length + 38 - 8 + fkot, 6)
-        g.DrawLine(rutopen, 38, 5, 27 * sst.Length + 20 + 38 + fkot, 5)
+        g.DrawString("2", fnsisu, Brushes.Black, 27 * sst.Length + 38 - 8 + hosei, 6)
+        g.DrawLine(rutopen, 38, 5, 27 * sst.Length + 20 + 38 + hosei, 5)
         ggb.DrawImage(mgaa, itix, itiy)
-        rutonaka2 = 38 + 27 * sst.Length + 11 + fkot
+        rutonaka2 = 38 + 27 * sst.Length + 11 + hosei
     End Function
     Function rutobun2(itix As Integer, itiy As Integer, usn As String, ssn As String) As Integer
         If usn = "" Or ssn = "" Then rutobun2 = 0 : Exit Function

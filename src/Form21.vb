@@ -383,15 +383,15 @@ Public Class Form21
         If sn = "" Then rutonaka2 = 0 : Exit Function
         Dim hako As Integer
         Dim tempa As String
-        Dim sx As Object
-        If fugo = -1 Then tempa = "(-" & sn & ")" : sx = -4 Else tempa = sn : sx = 14
+        Dim hosei As Integer
+        If fugo = -1 Then tempa = "(-" & sn & ")" : hosei = -4 Else tempa = sn : hosei = 14
         g.FillRectangle(Brushes.White, 0, 0, 350, 80)
         g.DrawString("√", fnbig, Brushes.Black, 0, 0)
         g.DrawString(tempa, fnbig, Brushes.Black, 38, 0)
-        g.DrawString("2", fnsisu, Brushes.Black, 27 * tempa.Length + 38 - 8 + sx, 6)
-        g.DrawLine(rutopen, 38, 5, 27 * tempa.Length + 20 + 38 + sx, 5)
+        g.DrawString("2", fnsisu, Brushes.Black, 27 * tempa.Length + 38 - 8 + hosei, 6)
+        g.DrawLine(rutopen, 38, 5, 27 * tempa.Length + 20 + 38 + hosei, 5)
         ggb.DrawImage(mgaa, itix, itiy)
-        hako = 38 + 27 * tempa.Length + 11 + sx : rutonaka2 = hako
+        hako = 38 + 27 * tempa.Length + 11 + hosei : rutonaka2 = hako
     End Function
     ''' <summary>
     ''' Draws √(ssn²×nsn), with the exponent only when sisu is above 1 and no "×" part when nsn is

@@ -167,24 +167,24 @@ Public Class Form23
     Function rutonaka2(itix As Integer, itiy As Integer, fugo As Integer, sn As String) As Integer
         Dim s1, s2 As Integer
         Dim s3 As String
-        Dim s4
+        Dim hosei As Integer
         If sn = "" Then Return 0
-        ' A negative radicand is shown as "(-n)" squared, and s4 shifts the exponent and bar to
+        ' A negative radicand is shown as "(-n)" squared, and hosei shifts the exponent and bar to
         ' fit. For "3" with fugo -1 the return is 38+108+11-4 = 153.
         If fugo = -1 Then
             s3 = "(-" + sn + ")"
-            s4 = -4
+            hosei = -4
         Else
             s3 = sn
-            s4 = 14
+            hosei = 14
         End If
         g.FillRectangle(Brushes.White, 0, 0, 350, 80)
         g.DrawString("√", fnbig, Brushes.Black, 0, 0)
         g.DrawString(s3, fnbig, Brushes.Black, 38, 0)
-        g.DrawString("2", fnsisu, Brushes.Black, 27 * s3.Length + 38 - 8 + s4, 6)
-        g.DrawLine(rutopen, 38, 5, 27 * s3.Length + 20 + 38 + s4, 5)
+        g.DrawString("2", fnsisu, Brushes.Black, 27 * s3.Length + 38 - 8 + hosei, 6)
+        g.DrawLine(rutopen, 38, 5, 27 * s3.Length + 20 + 38 + hosei, 5)
         ggb.DrawImage(mgaa, itix, itiy)
-        s1 = 38 + 27 * s3.Length + 11 + s4
+        s1 = 38 + 27 * s3.Length + 11 + hosei
         s2 = s1
         Return s2
     End Function

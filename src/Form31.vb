@@ -228,10 +228,10 @@ Public Class Form31
                 ' The second term is shown as |fa2|·ba1 over √ba1, which equals |fa2|√ba1, so the
                 ' expected coefficient is just fa1 + fa2. Example: fa1 = 2, fa2 = −3, ba1 = 5
                 ' shows 2√5 − 15/√5 and expects "-√5".
-                ba2 = CInt(fa2 * ba1)
+                ba2 = fa2 * ba1
                 ff2 = Math.Abs(ba2).ToString
 
-                kota1 = CInt(fa1 + fa2)
+                kota1 = fa1 + fa2
                 nakast = kota1.ToString
                 ' Answers are compared as exact strings, so this follows the rules for typed
                 ' answers: no "+", a coefficient of 1 is dropped, and zero is just "0".
@@ -661,7 +661,7 @@ Public Class Form31
             monsuy = 10
         End If
 
-        monsux = CInt(Math.Ceiling(monsu / 10))
+        monsux = Math.Ceiling(monsu / 10)
 
         Dim gaittt As New Bitmap(PictureBox1.Image)
         Dim gaiguraf As Graphics = Graphics.FromImage(canvasall)
@@ -694,7 +694,7 @@ Public Class Form31
             monsuy = 10
         End If
 
-        monsux = CInt(Math.Ceiling(monsu / 10))
+        monsux = Math.Ceiling(monsu / 10)
 
         Dim gaittt As New Bitmap(PictureBox1.Image)
         Dim gaiguraf As Graphics = Graphics.FromImage(canvasall)
@@ -809,7 +809,7 @@ Public Class Form31
         ' The rate is correct answers × 100 over exercises shown (Label6), not over answers
         ' checked. Label6 is at least 1 here, because PictureBox1 has no image until Button1_Click
         ' has counted an exercise. Example: 2 of 3 gives "66.6666666666667".
-        Label10.Text = (CDbl(Integer.Parse(Label8.Text) * 100) / Integer.Parse(Label6.Text)).ToString
+        Label10.Text = ((Integer.Parse(Label8.Text) * 100) / Integer.Parse(Label6.Text)).ToString
 
         Dim iti, tyo, tyo2, iti2, juu As Integer
         Dim str, strn As String
@@ -1186,7 +1186,7 @@ Public Class Form31
     Function rutonaka2(itix As Integer, itiy As Integer, fugo As Integer, sn As String) As Integer
         Dim tyo As Integer
         Dim stx As String
-        Dim hosei As Object
+        Dim hosei As Integer
 
         If sn = "" Then
             tyo = 0

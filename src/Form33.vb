@@ -429,30 +429,30 @@ Public Class Form33
     Public Function rutonaka2(itix As Integer, itiy As Integer, fugo As Integer, sn As String) As Integer
         Dim mojisu, fugof As String
         Dim itix2, a3 As Integer
-        Dim siba As Integer
+        Dim hosei As Integer
 
         If sn = "" Then
             itix2 = 0
         Else
             If fugo = -1 Then
                 fugof = "(-" + sn + ")"
-                ' siba moves the exponent and the end of the bar: -4 after a closing bracket, 14
+                ' hosei moves the exponent and the end of the bar: -4 after a closing bracket, 14
                 ' after a plain number.
-                siba = -4
+                hosei = -4
             Else
                 fugof = sn
-                siba = 14
+                hosei = 14
             End If
 
             g.FillRectangle(Brushes.White, 0, 0, mgaa.Width, mgaa.Height)
             g.DrawString("√", fnbig, Brushes.Black, 0, 0)
             g.DrawString(fugof, fnbig, Brushes.Black, 38, 0)
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * fugof.Length + 38 - 8 + siba, 6)
+            g.DrawString("2", fnsisu, Brushes.Black, 27 * fugof.Length + 38 - 8 + hosei, 6)
 
-            g.DrawLine(rutopen, 38, 5, 27 * fugof.Length + 20 + 38 + siba, 5)
+            g.DrawLine(rutopen, 38, 5, 27 * fugof.Length + 20 + 38 + hosei, 5)
             ggb.DrawImage(mgaa, itix, itiy)
 
-            a3 = 38 + 27 * fugof.Length + 11 + siba
+            a3 = 38 + 27 * fugof.Length + 11 + hosei
             itix2 = a3
         End If
         Return itix2

@@ -1156,23 +1156,23 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
             kazu = 0
         Else
             Dim sn2 As String
-            Dim hugosuzi
+            Dim hosei As Integer
             If fugo = -1 Then
                 sn2 = "(-" & sn & ")"
-                hugosuzi = -4
+                hosei = -4
             Else
                 sn2 = sn
-                hugosuzi = 14
+                hosei = 14
             End If
 
             g.FillRectangle(Brushes.White, 0, 0, 350, 80)
             g.DrawString("√", fnbig, Brushes.Black, 0, 0)
             g.DrawString(sn2, fnbig, Brushes.Black, 38, 0)
-            g.DrawString("2", fnsisu, Brushes.Black, (27 * sn2.Length + 38 - 8) + hugosuzi, 6)
-            g.DrawLine(rutopen, 38, 5, 27 * sn2.Length + 20 + 38 + hugosuzi, 5)
+            g.DrawString("2", fnsisu, Brushes.Black, (27 * sn2.Length + 38 - 8) + hosei, 6)
+            g.DrawLine(rutopen, 38, 5, 27 * sn2.Length + 20 + 38 + hosei, 5)
 
             ggb.DrawImage(mgaa, itix, itiy)
-            kazu = 38 + 27 * sn2.Length + 11 + hugosuzi
+            kazu = 38 + 27 * sn2.Length + 11 + hosei
         End If
         Return kazu
     End Function

@@ -917,21 +917,21 @@ Public Class Form51
         If sn = "" Then Return 0
         Dim sn2 As String
         Dim x As Integer
-        Dim ix As Integer
+        Dim hosei As Integer
         If fugo = -1 Then
             sn2 = "(-" + sn + ")"
-            ix = -4
+            hosei = -4
         Else
             sn2 = sn
-            ix = 14
+            hosei = 14
         End If
         g.FillRectangle(Brushes.White, 0, 0, 350, 80)
         g.DrawString("√", fnbig, Brushes.Black, 0, 0)
         g.DrawString(sn2, fnbig, Brushes.Black, 38, 0)
-        g.DrawString("2", fnsisu, Brushes.Black, 27 * sn2.Length + 38 - 8 + ix, 6)
-        g.DrawLine(rutopen, 38, 5, 27 * sn2.Length + 20 + 38 + ix, 5)
+        g.DrawString("2", fnsisu, Brushes.Black, 27 * sn2.Length + 38 - 8 + hosei, 6)
+        g.DrawLine(rutopen, 38, 5, 27 * sn2.Length + 20 + 38 + hosei, 5)
         ggb.DrawImage(mgaa, itix, itiy)
-        x = 38 + 27 * sn2.Length + 11 + ix
+        x = 38 + 27 * sn2.Length + 11 + hosei
         Return x
     End Function
     ''' <summary>

@@ -849,7 +849,7 @@ Public Class Form61
         Dim itisenx As Integer
 
         Dim fugosn As String
-        Dim tan As Object
+        Dim hosei As Integer
 
         If sn = "" Then
             Return 0
@@ -857,21 +857,21 @@ Public Class Form61
 
         If fugo = -1 Then
             fugosn = "(-" & sn & ")"
-            tan = -4
+            hosei = -4
         Else
             fugosn = sn
-            tan = 14
+            hosei = 14
         End If
 
         g.FillRectangle(Brushes.White, 0, 0, 350, 80)
 
         g.DrawString("√", fnbig, Brushes.Black, 0, 0)
         g.DrawString(fugosn, fnbig, Brushes.Black, 38, 0)
-        g.DrawString("2", fnsisu, Brushes.Black, 27 * fugosn.Length + 38 - 8 + tan, 6)
-        g.DrawLine(rutopen, 38, 5, 27 * fugosn.Length + 20 + 38 + tan, 5)
+        g.DrawString("2", fnsisu, Brushes.Black, 27 * fugosn.Length + 38 - 8 + hosei, 6)
+        g.DrawLine(rutopen, 38, 5, 27 * fugosn.Length + 20 + 38 + hosei, 5)
 
         ggb.DrawImage(mgaa, itix, itiy)
-        itisenx = 38 + 27 * fugosn.Length + 11 + tan
+        itisenx = 38 + 27 * fugosn.Length + 11 + hosei
 
         Return itisenx
     End Function
