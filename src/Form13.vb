@@ -215,7 +215,6 @@ Public Class Form13
     ''' </summary>
     Function rutosoto(itix As Integer, itiy As Integer, nsn As String, ssn As String, sisu As Integer) As Integer
         If ssn = "" Then rutosoto = 0 : Exit Function
-        Dim sn3 As Integer
 
         g.FillRectangle(Brushes.White, 0, 0, 350, 80)
         g.DrawString("√", fnbig, Brushes.Black, 0, 0)

@@ -325,8 +325,6 @@ Public Class Form23
 
     Function rutobun(itix As Integer, itiy As Integer, usn As String, ssn As String) As Integer
         Dim s1, s2 As Integer
-        Dim hutatu As Integer
-        Dim naga As Integer
         Dim lname As String
         If usn.Length > ssn.Length Then
             lname = usn

@@ -106,11 +106,6 @@ Public Class Form31
         End If
 
         Dim tux, tuy, zuu, hofug As Integer
-        Dim hafug As Integer
-        Dim rutoheinin As Double
-        Dim rrutoheinin As Double
-        Dim fag1, fag2, bag As Integer
-        Dim rutoheinin2 As Double
         han = True
 
         Button2.Show()
@@ -135,7 +130,6 @@ Public Class Form31
 
         PictureBox1.BringToFront()
 
-        Dim i As Integer
         Dim huku As Integer
         Dim ss(26) As Integer
 
@@ -746,9 +740,6 @@ Public Class Form31
         Dim g As Graphics = Graphics.FromImage(kaitoimage)
         Dim puen As New Pen(Color.Black, 5)
 
-        Dim ddd As Integer
-        Dim strs As String
-        Dim strt As String
         Dim midok As Integer
 
         If uekai = 3 Then
@@ -811,7 +802,7 @@ Public Class Form31
         ' has counted an exercise. Example: 2 of 3 gives "66.6666666666667".
         Label10.Text = ((Integer.Parse(Label8.Text) * 100) / Integer.Parse(Label6.Text)).ToString
 
-        Dim iti, tyo, tyo2, iti2, juu As Integer
+        Dim iti, tyo, iti2, juu As Integer
         Dim str, strn As String
 
         ' This redraws the typed answer over the tinted area at about 29 px per character. The
@@ -1149,7 +1140,6 @@ Public Class Form31
         Dim sh As Integer 'スペース  半角
         Dim zh As Integer 'スフェース 全角
         Dim fi As Integer '文字数 辺長１
-        Dim fis As Integer 'マイナス付き
         Dim fk As Integer '括弧
         Dim fki As Integer '括弧内数字
         Dim samo As Integer
@@ -1338,7 +1328,6 @@ Public Class Form31
     ''' </summary>
     Function ruto(itix As Integer, itiy As Integer, sn As String) As Integer
         Dim tyo As Integer
-        Dim sis As Integer
         If sn = "" Then
             tyo = 0
             Return 0

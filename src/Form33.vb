@@ -427,7 +427,7 @@ Public Class Form33
     ''' fugof is "(-3)" and the returned width is 38+108+11-4 = 153.
     ''' </summary>
     Public Function rutonaka2(itix As Integer, itiy As Integer, fugo As Integer, sn As String) As Integer
-        Dim mojisu, fugof As String
+        Dim fugof As String
         Dim itix2, a3 As Integer
         Dim hosei As Integer
 

@@ -140,7 +140,7 @@ Public Class Form41
             PictureBox1.BringToFront()
 
             '前書き
-            Dim lastX, lastY As Integer
+            Dim lastX As Integer
             Dim i As Integer
 
             Dim f, b As Integer

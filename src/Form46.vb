@@ -124,7 +124,7 @@ Public Class Form46
     ''' </summary>
     Function rutobunyurikaen(itix As Integer, itiy As Integer, fu As Integer, sn As String, usn As String, ssn As String, snd As String) As Integer
         '分数の有理化
-        Dim tix, tiy As Integer
+        Dim tix As Integer
 
         '空白だったらreturn 0
         If usn = "" Or ssn = "" Then Return 0
@@ -201,7 +201,7 @@ Public Class Form46
     ''' </summary>
     Function rutobunyurikago(itix As Integer, itiy As Integer, fu As Integer, sn As String, usn As String, ssn As String) As Integer
         '分数の有理化
-        Dim tix, tiy, Kekka, usnki, ssnki, nakadukiki, snKi As Integer
+        Dim tix, Kekka, usnki, ssnki, nakadukiki, snKi As Integer
         Dim fuu As String
 
         '空白だったらreturn 0
@@ -278,7 +278,7 @@ Public Class Form46
     ''' </summary>
     Function rutobunyurika(itix As Integer, itiy As Integer, fu As Integer, sn As String, usn As String, ssn As String) As Integer
         '分数の有理化
-        Dim tix, tiy, Kekka, usnki, ssnki, nakadukiki, snKi, Kekka2 As Integer
+        Dim tix, Kekka, usnki, ssnki, nakadukiki, Kekka2 As Integer
         Dim fuu As String
 
         '空白だったらreturn 0
@@ -348,7 +348,7 @@ Public Class Form46
         '分数の有理化
 
 
-        Dim tix, usnki, ssnki, nakadukiki, snKi, Kekka As Integer
+        Dim tix, usnki, ssnki As Integer
         Dim fuu As String
 
         '空白だったらreturn 0
@@ -530,7 +530,7 @@ Public Class Form46
     ''' </summary>
     Function rutobunyurikaenenen(itix As Integer, itiy As Integer, fu As Integer, sn As String, usn As String, ssn As String, snd As String) As Integer
         '分数の有理化
-        Dim tix, tiy, Kekka, usnki, ssnki, nakadukiki, snKi As Integer
+        Dim tix, usnki, ssnki, nakadukiki, snKi As Integer
         Dim fuu As String
 
         '空白だったらreturn 0
@@ -694,7 +694,7 @@ Public Class Form46
     ''' </summary>
     Function rutobunyurikaenen(itix As Integer, itiy As Integer, fu As Integer, sn As String, usn As String, ssn As String, snd As String) As Integer
         '分数の有理化
-        Dim tix, tiy, Kekka, usnki, ssnki, nakadukiki, snKi As Integer
+        Dim tix, usnki, ssnki, nakadukiki, snKi As Integer
         Dim fuu As String
 
         '空白だったらreturn 0

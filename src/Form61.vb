@@ -385,8 +385,8 @@ Public Class Form61
     ''' without a root. Either string empty returns 0.
     ''' </summary>
     Function rutobun2(itix As Integer, itiy As Integer, usn As String, ssn As String) As Integer
-        Dim itisenx, itiseny As Integer
-        Dim hantei, haba, span As Integer
+        Dim itisenx As Integer
+        Dim haba, span As Integer
         Dim dweb As String
 
         If usn = "" Or ssn = "" Then
@@ -695,7 +695,7 @@ Public Class Form61
         ' The division yields a Double, so 2 correct out of 3 shows as "66.6666666666667".
         Label10.Text = ((Integer.Parse(Label8.Text) * 100) / Integer.Parse(Label6.Text)).ToString
 
-        Dim lew, sur, sur2, surf, surf2 As Integer
+        Dim sur, surf, surf2 As Integer
         Dim sbstr, sbstr2 As String
 
 
@@ -816,9 +816,7 @@ Public Class Form61
     ''' </summary>
     Function dotsu(sss As String) As Integer
         Dim shisou1 As Integer
-        Dim op1, op2, op2h, op2k, op3, op4, op4h, op4k, op5, op5h, op5k, moji1, moji2, moji3, mojis, spase, switch1 As Integer
-
-        Dim sss2, sss3 As String
+        Dim op1, op2, op3, op4, op4h, op4k, op5, op5h, moji1 As Integer
 
         op1 = countchar(sss, "×")
         op2 = countchar(sss, "÷")
@@ -883,7 +881,7 @@ Public Class Form61
     Function rutosoto(itix As Integer, itiy As Integer, nsn As String, ssn As String, sisu As Integer) As Integer
         Dim itisenx As Integer
         Dim nakamoji As String
-        Dim sia, sib As Integer 'しいえーは右上のーずまいしの分 ，゛いびーはななめおかっこ×
+        Dim sib As Integer 'しいえーは右上のーずまいしの分 ，゛いびーはななめおかっこ×
 
         If ssn = "" Then
             Return 0
