@@ -165,7 +165,7 @@ Public Class Form23
     End Function
 
     Function rutonaka2(itix As Integer, itiy As Integer, fugo As Integer, sn As String) As Integer
-        Dim s1, s2 As Integer
+        Dim s1 As Integer
         Dim s3 As String
         Dim hosei As Integer
         If sn = "" Then Return 0
@@ -185,8 +185,7 @@ Public Class Form23
         g.DrawLine(rutopen, 38, 5, 27 * s3.Length + 20 + 38 + hosei, 5)
         ggb.DrawImage(mgaa, itix, itiy)
         s1 = 38 + 27 * s3.Length + 11 + hosei
-        s2 = s1
-        Return s2
+        Return s1
     End Function
     Function rutobun2(itix As Integer, itiy As Integer, usn As String, ssn As String) As Integer
         Dim s1, s2 As Integer

@@ -402,7 +402,7 @@ Public Class Form33
     ''' </summary>
     Public Function dotsu(sss As String) As Integer
         Dim ju1, ju2, ju3, ju4, ju5, ju6, ju7, ju8 As Integer
-        Dim moji, mojix, mojix2 As Integer
+        Dim mojix, mojix2 As Integer
         Dim suutyuu, suuko As Integer
         ju1 = countchar(sss, "×")
         ju2 = countchar(sss, "÷")
@@ -412,10 +412,8 @@ Public Class Form33
         ju6 = countchar(sss, "(")
         ju7 = countchar(sss, ")")
         ju8 = ju5 + ju6 + ju7
-        moji = countchar(sss, " ")
-        mojix = moji
-        moji = countchar(sss, ChrW(&H3000))
-        mojix2 = moji
+        mojix = countchar(sss, " ")
+        mojix2 = countchar(sss, ChrW(&H3000))
 
         suuko = sss.Length - ju4 - ju8 - mojix - mojix2
         suutyuu = suuko * 30 + ju4 * 31 + ju8 * 18 + mojix * 15 + mojix2 * 40 + 7
@@ -428,7 +426,7 @@ Public Class Form33
     ''' </summary>
     Public Function rutonaka2(itix As Integer, itiy As Integer, fugo As Integer, sn As String) As Integer
         Dim fugof As String
-        Dim itix2, a3 As Integer
+        Dim itix2 As Integer
         Dim hosei As Integer
 
         If sn = "" Then
@@ -452,8 +450,7 @@ Public Class Form33
             g.DrawLine(rutopen, 38, 5, 27 * fugof.Length + 20 + 38 + hosei, 5)
             ggb.DrawImage(mgaa, itix, itiy)
 
-            a3 = 38 + 27 * fugof.Length + 11 + hosei
-            itix2 = a3
+            itix2 = 38 + 27 * fugof.Length + 11 + hosei
         End If
         Return itix2
 
@@ -465,7 +462,7 @@ Public Class Form33
     ''' </summary>
     Public Function rutobun2(itix As Integer, itiy As Integer, usn As String, ssn As String) As Integer
         Dim mojisu As String
-        Dim itix2, a1, a3 As Integer
+        Dim itix2, a1 As Integer
 
         If usn = "" Or ssn = "" Then
             itix2 = 0
@@ -499,8 +496,7 @@ Public Class Form33
             gb.DrawLine(rutopen, 5, 53, 27 * mojisu.Length + 20 + 38 + 10, 53)
             ggb.DrawImage(mgbb, itix, itiy)
 
-            a3 = 38 + 27 * mojisu.Length + 20
-            itix2 = a3
+            itix2 = 38 + 27 * mojisu.Length + 20
         End If
         Return itix2
     End Function
@@ -511,7 +507,7 @@ Public Class Form33
     ''' </summary>
     Public Function rutosoto(itix As Integer, itiy As Integer, nsn As String, ssn As String, sisu As Integer) As Integer
         Dim mojisu As String
-        Dim itix2, a1, a3 As Integer
+        Dim itix2, a1 As Integer
 
         If ssn = "" Then
             itix2 = 0
@@ -538,8 +534,7 @@ Public Class Form33
             g.DrawLine(rutopen, 38, 5, 27 * mojisu.Length + 82 + a1 + 27 * ssn.Length, 5)
             ggb.DrawImage(mgaa, itix, itiy)
 
-            a3 = 38 + 27 * mojisu.Length + 34 + a1 + 27 * ssn.Length
-            itix2 = a3
+            itix2 = 38 + 27 * mojisu.Length + 34 + a1 + 27 * ssn.Length
         End If
         Return itix2
     End Function
@@ -549,7 +544,7 @@ Public Class Form33
     ''' </summary>
     Public Function rutosoto2(itix As Integer, itiy As Integer, nsn As String, ssn As String, sisu As Integer) As Integer
         Dim mojisu As String
-        Dim itix2, a1, a3 As Integer
+        Dim itix2, a1 As Integer
 
         If nsn = "" Or ssn = "" Then
             itix2 = 0
@@ -569,8 +564,7 @@ Public Class Form33
             g.DrawLine(rutopen, 38, 5, 27 * mojisu.Length + 20 + 38 + 28 + a1, 5)
             ggb.DrawImage(mgaa, itix, itiy)
 
-            a3 = 38 + 27 * mojisu.Length + 10 + 18 + 10 + a1
-            itix2 = a3
+            itix2 = 38 + 27 * mojisu.Length + 10 + 18 + 10 + a1
         End If
         Return itix2
     End Function
@@ -580,7 +574,7 @@ Public Class Form33
     ''' </summary>
     Public Function ruto3(itix As Integer, itiy As Integer, sn1 As String, sn2 As String, sn3 As String) As Integer
         Dim mojisu As String
-        Dim itix2, a3 As Integer
+        Dim itix2 As Integer
 
         If sn1 = "" Or sn2 = "" Or sn3 = "" Then
             itix2 = 0
@@ -594,8 +588,7 @@ Public Class Form33
             g.DrawLine(rutopen, 38, 5, 27 * mojisu.Length + 30 + 46 + 30, 5)
             ggb.DrawImage(mgaa, itix, itiy)
 
-            a3 = 38 + 27 * mojisu.Length + 10 + 28 + 22
-            itix2 = a3
+            itix2 = 38 + 27 * mojisu.Length + 10 + 28 + 22
         End If
         Return itix2
     End Function
@@ -606,7 +599,7 @@ Public Class Form33
     ''' unconditionally.
     ''' </summary>
     Public Function ruto(itix As Integer, itiy As Integer, sn As String) As Integer
-        Dim itix2, a3 As Integer
+        Dim itix2 As Integer
 
         If sn = "" Then
             itix2 = 0
@@ -617,8 +610,7 @@ Public Class Form33
 
             g.DrawLine(rutopen, 38, 5, 27 * sn.Length + 20 + 38, 5)
             ggb.DrawImage(mgaa, itix, itiy)
-            a3 = 38 + 27 * sn.Length + 10
-            itix2 = a3
+            itix2 = 38 + 27 * sn.Length + 10
         End If
         Return itix2
     End Function
@@ -665,7 +657,7 @@ Public Class Form33
     ''' </summary>
     Public Function rutobun(itix As Integer, itiy As Integer, usn As String, ssn As String) As Integer
         Dim mojisu As String
-        Dim itix2, a1, a3 As Integer
+        Dim itix2, a1 As Integer
 
         If usn.Length > ssn.Length Then
             mojisu = usn
@@ -697,8 +689,7 @@ Public Class Form33
             End If
 
             ggb.DrawImage(mgbb, itix, itiy)
-            a3 = 38 + 27 * mojisu.Length + 15
-            itix2 = a3
+            itix2 = 38 + 27 * mojisu.Length + 15
         End If
         Return itix2
     End Function
@@ -845,8 +836,7 @@ Public Class Form33
             ' width.
             gb.DrawLine(rutopen, 5, 53, 27 * mojisu.Length + 20 + 38, 53)
             ggb.DrawImage(mgbb, itix, itiy)
-            a3 = 38 + 27 * mojisu.Length + 15
-            itix2 = a3
+            itix2 = 38 + 27 * mojisu.Length + 15
         End If
         Return itix2
     End Function
@@ -989,8 +979,7 @@ Public Class Form33
             End If
             gb.DrawLine(rutopen, 5, 53, 27 * mojisu.Length + 20 + 38 + 55, 53)
             ggb.DrawImage(mgbb, itix, itiy)
-            a3 = 38 + 27 * mojisu.Length + 20 + 45
-            itix2 = a3
+            itix2 = 38 + 27 * mojisu.Length + 20 + 45
         End If
         Return itix2
     End Function

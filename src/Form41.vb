@@ -1049,22 +1049,19 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         makakko = makakkoa + kakko1 + kakko2
 
 
-        Dim hankaku, zenkaku, l3 As Integer
+        Dim hankaku, zenkaku As Integer
         hankaku = countchar(sss, " ")
-        l3 = hankaku
         zenkaku = countchar(sss, "　")
-        Dim l4 As Integer
-        l4 = zenkaku
         Dim mozilength As Integer
-        mozilength = sss.Length - l - makakko - l3 - l4
+        mozilength = sss.Length - l - makakko - hankaku - zenkaku
         Dim soudot As Integer
 
         '全部を足す
         soudot = mozilength * 30
         soudot = soudot + l * 31
         soudot = soudot + makakko * 18
-        soudot = soudot + l3 * 15
-        soudot = soudot + l4 * 40
+        soudot = soudot + hankaku * 15
+        soudot = soudot + zenkaku * 40
         count2 = soudot + 7
         Return count2
     End Function
