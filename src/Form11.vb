@@ -119,8 +119,8 @@ Public Class Form11
     ''' </summary>
     Sub kurikaito()
         Button2.Hide() : Button1.Show()
-        Dim bm3 As New Bitmap(PictureBox1.Image)
-        Dim gg2 As Graphics = Graphics.FromImage(bm3)
+        Dim kaitoimage As New Bitmap(PictureBox1.Image)
+        Dim gg2 As Graphics = Graphics.FromImage(kaitoimage)
         ' An empty answer leaves the problem open without scoring it.
         If TextBox5.Text = "" Then Button1.Hide() : Button2.Show() : Exit Sub
         If kota1st = TextBox5.Text Then gg2.FillRectangle(Brushes.LightCyan, 450, 0, 380, 130) : Call kaitogosei() : Button1.Focus() : Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString Else gg2.FillRectangle(Brushes.Yellow, 450, 0, 380, 130) : Call kaitogomati() : Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString : If CheckBox1.Checked Then Form13.Show() : Form13.Focus()
@@ -136,7 +136,7 @@ Public Class Form11
             gg2.DrawLine(rutopen, sx1, 45, sx1 + t.Length * 29 + 15, 45)
             gg2.DrawString(t, fnt, Brushes.Black, sx1, 40)
         End If
-        PictureBox1.Image = bm3
+        PictureBox1.Image = kaitoimage
         PictureBox1.BringToFront()
     End Sub
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown

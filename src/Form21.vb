@@ -188,34 +188,34 @@ Public Class Form21
         ' 10, and 11 gives column 2 row 1. The division is floating point before Ceiling.
         monsuy = monsu Mod 10 : If monsuy = 0 Then monsuy = 10
         monsux = Math.Ceiling(monsu / 10)
-        Dim PBbi As New Bitmap(PictureBox1.Image)  '画像のクローンbm
+        Dim mondai As New Bitmap(PictureBox1.Image)  '画像のクローンbm
         Dim gg2 As Graphics = Graphics.FromImage(canvasall)
         gg2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form22.PictureBox1.Image IsNot Nothing Then
-            Dim BmpB1 As Bitmap   '画像のクローン
-            BmpB1 = New Bitmap(Form22.PictureBox1.Image)
-            gg2.DrawImage(BmpB1, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
-            BmpB1.Dispose()
+            Dim kiroku As Bitmap   '画像のクローン
+            kiroku = New Bitmap(Form22.PictureBox1.Image)
+            gg2.DrawImage(kiroku, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
+            kiroku.Dispose()
         End If
-        gg2.DrawImage(PBbi, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        gg2.Dispose() : PBbi.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose() : mondai.Dispose()
         Form22.PictureBox1.Image = canvasall
     End Sub
     Sub reportmondai()
         If kirokuhyouji Then Form22.Show()
         monsuy = monsu Mod 10 : If monsuy = 0 Then monsuy = 10
         monsux = Math.Ceiling(monsu / 10)
-        Dim PBbi As New Bitmap(PictureBox1.Image)  '画像のクローンbm
+        Dim mondai As New Bitmap(PictureBox1.Image)  '画像のクローンbm
         Dim gg2 As Graphics = Graphics.FromImage(canvasall)
         gg2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form22.PictureBox1.Image IsNot Nothing Then
-            Dim BmpB1 As Bitmap   '画像のクローン
-            BmpB1 = New Bitmap(Form22.PictureBox1.Image)
-            gg2.DrawImage(BmpB1, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
-            BmpB1.Dispose()
+            Dim kiroku As Bitmap   '画像のクローン
+            kiroku = New Bitmap(Form22.PictureBox1.Image)
+            gg2.DrawImage(kiroku, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
+            kiroku.Dispose()
         End If
-        gg2.DrawImage(PBbi, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        gg2.Dispose() : PBbi.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose() : mondai.Dispose()
         Form22.PictureBox1.Image = canvasall
         monsu += 1
     End Sub
@@ -236,9 +236,9 @@ Public Class Form21
         Button2.Hide() : Button1.Show()
 
         Dim gg2 As Graphics
-        Dim bm3 As Bitmap   '画像のクローン3
-        bm3 = New Bitmap(PictureBox1.Image)
-        gg2 = Graphics.FromImage(bm3)
+        Dim kaitoimage As Bitmap   '画像のクローン3
+        kaitoimage = New Bitmap(PictureBox1.Image)
+        gg2 = Graphics.FromImage(kaitoimage)
         Dim num As Integer
         Dim penmaru As New Pen(Color.Black, 5)
         If uekai = 3 Then
@@ -270,7 +270,7 @@ Public Class Form21
             End If
         End If
         gg2.Dispose()
-        PictureBox1.Image = bm3
+        PictureBox1.Image = kaitoimage
         PictureBox1.BringToFront()
         ' Marks the problem as graded so the next click does not advance monsu a second time, and
         ' Enter does not grade it again.

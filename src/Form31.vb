@@ -588,28 +588,28 @@ Public Class Form31
     End Sub
 
     Sub kaitomae()
-        Dim canvass As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(canvass)
-        Dim fft As New Font("Arial", 20)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
+        Dim fn As New Font("Arial", 20)
 
-        g.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        g.DrawString("答えを入れ", fft, Brushes.SlateGray, 13, 25)
-        g.DrawString("解答クリック", fft, Brushes.DimGray, 10, 65)
-        g.Dispose()
-        fft.Dispose()
+        gg2.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gg2.DrawString("答えを入れ", fn, Brushes.SlateGray, 13, 25)
+        gg2.DrawString("解答クリック", fn, Brushes.DimGray, 10, 65)
+        gg2.Dispose()
+        fn.Dispose()
 
-        PictureBox3.Image = canvass
+        PictureBox3.Image = ob
     End Sub
     Sub kaitogosei()
-        Dim canvass As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(canvass)
-        Dim fft As New Font("Arial", 40, FontStyle.Bold)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
+        Dim fn As New Font("Arial", 40, FontStyle.Bold)
 
-        g.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        g.DrawString("正解", fft, Brushes.Violet, 16, 36)
-        g.Dispose()
-        fft.Dispose()
-        PictureBox3.Image = canvass
+        gg2.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gg2.DrawString("正解", fn, Brushes.Violet, 16, 36)
+        gg2.Dispose()
+        fn.Dispose()
+        PictureBox3.Image = ob
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
@@ -617,28 +617,28 @@ Public Class Form31
     End Sub
 
     Sub kaitogomati()
-        Dim canvass As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(canvass)
-        Dim fft As New Font("Arial", 30)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
+        Dim fn As New Font("Arial", 30)
 
-        g.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        g.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-        g.DrawString("間違い", fft, Brushes.Gray, 16, 39)
-        g.Dispose()
-        fft.Dispose()
-        PictureBox3.Image = canvass
+        gg2.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gg2.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gg2.DrawString("間違い", fn, Brushes.Gray, 16, 39)
+        gg2.Dispose()
+        fn.Dispose()
+        PictureBox3.Image = ob
     End Sub
     Sub tokikata()
-        Dim canvass As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(canvass)
-        Dim fft As New Font("Arial", 20)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
+        Dim fn As New Font("Arial", 20)
 
-        g.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        g.DrawString("次の問題を", fft, Brushes.SlateGray, 13, 25)
-        g.DrawString("　クリック", fft, Brushes.DimGray, 20, 65)
-        g.Dispose()
-        fft.Dispose()
-        PictureBox3.Image = canvass
+        gg2.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gg2.DrawString("次の問題を", fn, Brushes.SlateGray, 13, 25)
+        gg2.DrawString("　クリック", fn, Brushes.DimGray, 20, 65)
+        gg2.Dispose()
+        fn.Dispose()
+        PictureBox3.Image = ob
     End Sub
 
     ''' <summary>
@@ -657,21 +657,21 @@ Public Class Form31
 
         monsux = Math.Ceiling(monsu / 10)
 
-        Dim gaittt As New Bitmap(PictureBox1.Image)
-        Dim gaiguraf As Graphics = Graphics.FromImage(canvasall)
+        Dim mondai As New Bitmap(PictureBox1.Image)
+        Dim gg2 As Graphics = Graphics.FromImage(canvasall)
 
-        gaiguraf.InterpolationMode = InterpolationMode.HighQualityBicubic
+        gg2.InterpolationMode = InterpolationMode.HighQualityBicubic
 
         ' The current sheet image is copied before being drawn into canvasall, since after the
         ' first exercise it is canvasall itself.
         If Form32.PictureBox1.Image IsNot Nothing Then
-            Dim gaiketa As New Bitmap(Form32.PictureBox1.Image)
-            gaiguraf.DrawImage(gaiketa, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
-            gaiketa.Dispose()
+            Dim kiroku As New Bitmap(Form32.PictureBox1.Image)
+            gg2.DrawImage(kiroku, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
+            kiroku.Dispose()
         End If
-        gaiguraf.DrawImage(gaittt, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        gaiguraf.Dispose()
-        gaittt.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose()
+        mondai.Dispose()
         Form32.PictureBox1.Image = canvasall
     End Sub
 
@@ -690,19 +690,19 @@ Public Class Form31
 
         monsux = Math.Ceiling(monsu / 10)
 
-        Dim gaittt As New Bitmap(PictureBox1.Image)
-        Dim gaiguraf As Graphics = Graphics.FromImage(canvasall)
+        Dim mondai As New Bitmap(PictureBox1.Image)
+        Dim gg2 As Graphics = Graphics.FromImage(canvasall)
 
-        gaiguraf.InterpolationMode = InterpolationMode.HighQualityBicubic
+        gg2.InterpolationMode = InterpolationMode.HighQualityBicubic
 
         If Form32.PictureBox1.Image IsNot Nothing Then
-            Dim gaiketa As New Bitmap(Form32.PictureBox1.Image)
-            gaiguraf.DrawImage(gaiketa, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
-            gaiketa.Dispose()
+            Dim kiroku As New Bitmap(Form32.PictureBox1.Image)
+            gg2.DrawImage(kiroku, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
+            kiroku.Dispose()
         End If
-        gaiguraf.DrawImage(gaittt, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        gaiguraf.Dispose()
-        gaittt.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose()
+        mondai.Dispose()
         Form32.PictureBox1.Image = canvasall
 
         ' This moves to the next slot only after the marked exercise is drawn. kurikaito sets
@@ -737,8 +737,8 @@ Public Class Form31
         Button1.Show()
 
         Dim kaitoimage As New Bitmap(PictureBox1.Image)
-        Dim g As Graphics = Graphics.FromImage(kaitoimage)
-        Dim puen As New Pen(Color.Black, 5)
+        Dim gg2 As Graphics = Graphics.FromImage(kaitoimage)
+        Dim penmaru As New Pen(Color.Black, 5)
 
         Dim midok As Integer
 
@@ -756,12 +756,12 @@ Public Class Form31
             If kota1st = TextBox5.Text And kota2st = "1" Then
                 ' Only the answer area from x = 450 is tinted, leaving the exercise on the left as
                 ' drawn.
-                g.FillRectangle(Brushes.LightCyan, 450, 0, 380, 130)
+                gg2.FillRectangle(Brushes.LightCyan, 450, 0, 380, 130)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
-                g.FillRectangle(Brushes.Yellow, 450, 0, 380, 130)
+                gg2.FillRectangle(Brushes.Yellow, 450, 0, 380, 130)
                 kaitogomati()
                 Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                 If CheckBox1.Checked = True Then
@@ -783,12 +783,12 @@ Public Class Form31
             ' and the denominator is not 1. An answer over 1 must be given in whole-expression
             ' mode.
             If kota1st = TextBox7.Text And kota2st = TextBox6.Text And TextBox6.Text <> "1" And fugofa = kotafugoa Then
-                g.FillRectangle(Brushes.LightCyan, 450, 0, 365, 130)
+                gg2.FillRectangle(Brushes.LightCyan, 450, 0, 365, 130)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
-                g.FillRectangle(Brushes.Yellow, 450, 0, 365, 130)
+                gg2.FillRectangle(Brushes.Yellow, 450, 0, 365, 130)
                 kaitogomati()
                 Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                 If CheckBox1.Checked = True Then
@@ -811,14 +811,14 @@ Public Class Form31
             iti = TextBox5.Text.IndexOf("√")
             tyo = iti * 29 + 490 - 5
             If iti = -1 Then
-                g.DrawString(TextBox5.Text, fnt, Brushes.Black, 450, 40)
+                gg2.DrawString(TextBox5.Text, fnt, Brushes.Black, 450, 40)
             Else
                 str = TextBox5.Text.Substring(0, iti + 1)
                 strn = TextBox5.Text.Substring(iti + 1)
                 midok = strn.Length * 29 + 15
-                g.DrawString(str, fnt, Brushes.Black, 450, 40)
-                g.DrawLine(rutopen, tyo, 45, tyo + midok, 45)
-                g.DrawString(strn, fnt, Brushes.Black, tyo, 40)
+                gg2.DrawString(str, fnt, Brushes.Black, 450, 40)
+                gg2.DrawLine(rutopen, tyo, 45, tyo + midok, 45)
+                gg2.DrawString(strn, fnt, Brushes.Black, tyo, 40)
             End If
         End If
         If uekai = 2 Then
@@ -828,7 +828,7 @@ Public Class Form31
             ' px.
             If kotafugoa = -1 Then
                 juu = 35
-                g.DrawString("-", fnt, Brushes.Black, 445, 42)
+                gg2.DrawString("-", fnt, Brushes.Black, 445, 42)
             Else
                 juu = 0
             End If
@@ -840,24 +840,24 @@ Public Class Form31
                 Else
                     midok = TextBox7.Text.Length * 29 + 10
                 End If
-                g.DrawLine(rutopen, 450 + juu, 68, tyo + midok + 8 + juu, 68)
+                gg2.DrawLine(rutopen, 450 + juu, 68, tyo + midok + 8 + juu, 68)
                 iti2 = (tyo + midok - 455 - TextBox7.Text.Length * 29) / 2
-                g.DrawString(TextBox7.Text, fnt, Brushes.Black, 450 + iti2 + juu, 10)
+                gg2.DrawString(TextBox7.Text, fnt, Brushes.Black, 450 + iti2 + juu, 10)
                 iti2 = (tyo + midok - 455 - TextBox6.Text.Length * 29) / 2
-                g.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + iti2 + juu, 70)
+                gg2.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + iti2 + juu, 70)
             Else
                 str = TextBox7.Text.Substring(0, iti + 1)
                 strn = TextBox7.Text.Substring(iti + 1)
                 midok = strn.Length * 29 + 15
-                g.DrawString(str, fnt, Brushes.Black, 450 + juu, 10)
-                g.DrawLine(rutopen, tyo + juu, 15, tyo + midok + juu, 15)
-                g.DrawString(strn, fnt, Brushes.Black, tyo + juu, 10)
-                g.DrawLine(rutopen, 450 + juu, 68, tyo + midok + 5 + juu, 68)
+                gg2.DrawString(str, fnt, Brushes.Black, 450 + juu, 10)
+                gg2.DrawLine(rutopen, tyo + juu, 15, tyo + midok + juu, 15)
+                gg2.DrawString(strn, fnt, Brushes.Black, tyo + juu, 10)
+                gg2.DrawLine(rutopen, 450 + juu, 68, tyo + midok + 5 + juu, 68)
                 iti2 = (tyo + midok - 455 - TextBox6.Text.Length * 29) / 2
-                g.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + iti2 + juu, 70)
+                gg2.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + iti2 + juu, 70)
             End If
         End If
-        g.Dispose()
+        gg2.Dispose()
         PictureBox1.Image = kaitoimage
         PictureBox1.BringToFront()
         kaitohan = True

@@ -557,60 +557,60 @@ Public Class Form41
     ''' </summary>
     Public Sub kaitomae()
         '解答の前
-        Dim canvas As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(canvas)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
 
         Dim fn As New Font("Arial", 20)
-        g.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        g.DrawString("答えを入れ", fn, Brushes.SlateGray, 13, 25)
-        g.DrawString("解答クリック", fn, Brushes.DimGray, 10, 65)
-        g.Dispose()
+        gg2.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gg2.DrawString("答えを入れ", fn, Brushes.SlateGray, 13, 25)
+        gg2.DrawString("解答クリック", fn, Brushes.DimGray, 10, 65)
+        gg2.Dispose()
         fn.Dispose()
 
 
-        PictureBox3.Image = canvas
+        PictureBox3.Image = ob
     End Sub
     Public Sub kaitogosei()
-        Dim canvas As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(canvas)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
 
         Dim fn As New Font("Arial", 40, FontStyle.Bold)
-        g.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        g.DrawString("正解", fn, Brushes.Violet, 16, 36)
-        g.Dispose()
+        gg2.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gg2.DrawString("正解", fn, Brushes.Violet, 16, 36)
+        gg2.Dispose()
         fn.Dispose()
 
 
-        PictureBox3.Image = canvas
+        PictureBox3.Image = ob
     End Sub
     Public Sub kaitogomati()
-        Dim canvas As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(canvas)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
 
         Dim fn As New Font("Arial", 30)
-        g.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        g.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-        g.DrawString("間違い", fn, Brushes.Gray, 16, 39)
-        g.Dispose()
+        gg2.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gg2.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gg2.DrawString("間違い", fn, Brushes.Gray, 16, 39)
+        gg2.Dispose()
         fn.Dispose()
 
 
-        PictureBox3.Image = canvas
+        PictureBox3.Image = ob
     End Sub
     Public Sub tokikata()
-        Dim canvas As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(canvas)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
 
         Dim fn As New Font("Arial", 20)
-        g.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        g.DrawString("次の問題を", fn, Brushes.SlateGray, 13, 25)
-        g.DrawString("　クリック", fn, Brushes.DimGray, 20, 65)
+        gg2.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gg2.DrawString("次の問題を", fn, Brushes.SlateGray, 13, 25)
+        gg2.DrawString("　クリック", fn, Brushes.DimGray, 20, 65)
 
-        g.Dispose()
+        gg2.Dispose()
         fn.Dispose()
 
 
-        PictureBox3.Image = canvas
+        PictureBox3.Image = ob
     End Sub
 
     ''' <summary>
@@ -628,24 +628,24 @@ Public Class Form41
 
         ' A copy of the current problem image is taken, so later drawing on PictureBox1 does not
         ' reach this slot.
-        Dim canvas As New Bitmap(PictureBox1.Image)
-        Dim g As Graphics = Graphics.FromImage(canvasall)
+        Dim mondai As New Bitmap(PictureBox1.Image)
+        Dim gg2 As Graphics = Graphics.FromImage(canvasall)
 
-        g.InterpolationMode =
+        gg2.InterpolationMode =
 System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
 
         ' The current sheet is drawn back in before the new slot, so earlier slots stay.
         If Form42.PictureBox1.Image IsNot Nothing Then
-            Dim Canvasa As New Bitmap(Form42.PictureBox1.Image)
-            g.DrawImage(Canvasa, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
-            Canvasa.Dispose()
+            Dim kiroku As New Bitmap(Form42.PictureBox1.Image)
+            gg2.DrawImage(kiroku, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
+            kiroku.Dispose()
         End If
 
         ' The 800×130 problem image is scaled into 200×50 on a 250×50 grid. The bicubic mode set
         ' above keeps the reduced text readable.
-        g.DrawImage(canvas, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        g.Dispose()
-        canvas.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose()
+        mondai.Dispose()
         Form42.PictureBox1.Image = canvasall
 
 
@@ -661,21 +661,21 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         If monsuy = 0 Then monsuy = 10
         monsux = Math.Ceiling(monsu / 10)
 
-        Dim canvas As New Bitmap(PictureBox1.Image)
-        Dim g As Graphics = Graphics.FromImage(canvasall)
+        Dim mondai As New Bitmap(PictureBox1.Image)
+        Dim gg2 As Graphics = Graphics.FromImage(canvasall)
 
-        g.InterpolationMode =
+        gg2.InterpolationMode =
 System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
 
         If Form42.PictureBox1.Image IsNot Nothing Then
-            Dim Canvasa As New Bitmap(Form42.PictureBox1.Image)
-            g.DrawImage(Canvasa, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
-            Canvasa.Dispose()
+            Dim kiroku As New Bitmap(Form42.PictureBox1.Image)
+            gg2.DrawImage(kiroku, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
+            kiroku.Dispose()
         End If
 
-        g.DrawImage(canvas, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        g.Dispose()
-        canvas.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose()
+        mondai.Dispose()
         Form42.PictureBox1.Image = canvasall
         ' Only a checked problem advances the slot counter.
         monsu = monsu + 1
@@ -717,35 +717,35 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         Button2.Hide()
         Button1.Show()
         ' Drawing goes on a copy, so rutovas and the record copy made by monde stay unmarked.
-        Dim canvas As New Bitmap(PictureBox1.Image)
-        Dim g As Graphics = Graphics.FromImage(canvas)
-        Dim rutopen5 As New Pen(Color.Black, 5)
+        Dim kaitoimage As New Bitmap(PictureBox1.Image)
+        Dim gg2 As Graphics = Graphics.FromImage(kaitoimage)
+        Dim penmaru As New Pen(Color.Black, 5)
         If uekai = 3 Then
             ' An empty answer undoes the button swap and leaves before any count changes.
             If TextBox5.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
                 han = True
-                g.Dispose()
-                rutopen5.Dispose()
+                gg2.Dispose()
+                penmaru.Dispose()
                 Exit Sub
             End If
             ' In integer mode the answer is the first box followed by the second, and the second
             ' begins with its own sign. It is right only when the answer's denominator kotanaka is
             ' "1". Example: for 1/(√10+3), "√10" plus "-3" matches kota1st.
             If kota1st = TextBox5.Text & TextBox8.Text And kotanaka = "1" Then
-                g.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
+                gg2.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
                 Call kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Int32.Parse(Label8.Text) + 1).ToString
             ElseIf kota2st = TextBox5.Text & TextBox8.Text And kotanaka = "1" Then
-                g.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
+                gg2.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
                 Call kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Int32.Parse(Label8.Text) + 1).ToString
             Else
                 '間違い
-                g.FillRectangle(Brushes.Yellow, 440, 0, 450, 130)
+                gg2.FillRectangle(Brushes.Yellow, 440, 0, 450, 130)
                 Call kaitogomati()
                 Label13.Text = (Int32.Parse(Label13.Text) + 1).ToString
 
@@ -763,24 +763,24 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
                 Button1.Hide()
                 Button2.Show()
                 han = True
-                g.Dispose()
-                rutopen5.Dispose()
+                gg2.Dispose()
+                penmaru.Dispose()
                 Exit Sub
             End If
             '"3，5/4"だと1/2になることがあるので，このような場合は除外する
             If kota1st = TextBox7.Text & TextBox3.Text And kotanaka = TextBox6.Text And TextBox6.Text <> "1" Then
-                g.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
+                gg2.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
                 Call kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Int32.Parse(Label8.Text) + 1).ToString
             ElseIf kota2st = TextBox7.Text & TextBox3.Text And kotanaka = TextBox6.Text And TextBox6.Text <> "1" Then
-                g.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
+                gg2.FillRectangle(Brushes.LightCyan, 440, 0, 450, 130)
                 Call kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Int32.Parse(Label8.Text) + 1).ToString
             Else
                 '間違い
-                g.FillRectangle(Brushes.Yellow, 440, 0, 450, 130)
+                gg2.FillRectangle(Brushes.Yellow, 440, 0, 450, 130)
                 Call kaitogomati()
                 Label13.Text = (Int32.Parse(Label13.Text) + 1).ToString
                 If CheckBox1.Checked = True Then
@@ -808,22 +808,22 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
             ' per character. Example: "3" puts it at x 474.
             f1 = TextBox5.Text.Length * 29 + 445
             If s1 = -1 Then
-                g.DrawString(TextBox5.Text, fnt, Brushes.Black, 440, 40)
+                gg2.DrawString(TextBox5.Text, fnt, Brushes.Black, 440, 40)
                 '分母の入力
                 If s2 = -1 Then '√が使われていない時の処理
-                    g.DrawString(TextBox8.Text, fnt, Brushes.Black, f1, 40)
+                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, f1, 40)
                 Else
                     ss1 = TextBox8.Text.Substring(0, s2 + 1)
                     ss2 = TextBox8.Text.Substring(s2 + 1)
                     kotasoto2 = kotafu2 + ss1.Length * 29 + f1 + 5
                     kotafu2 = ss2.Length * 29 + 15
 
-                    g.DrawString(ss1, fnt, Brushes.Black, f1, 40)
-                    g.DrawLine(rutopen, kotasoto2, 45, kotasoto2 + kotafu2, 45)
+                    gg2.DrawString(ss1, fnt, Brushes.Black, f1, 40)
+                    gg2.DrawLine(rutopen, kotasoto2, 45, kotasoto2 + kotafu2, 45)
                     If ss1.Length > 2 Then
-                        g.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
                     Else
-                        g.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
                     End If
                 End If
             Else
@@ -831,27 +831,27 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
                 ss2 = TextBox5.Text.Substring(s1 + 1)
 
                 kotafu2 = ss2.Length * 29 + 15
-                g.DrawString(ss1, fnt, Brushes.Black, 440, 40)
-                g.DrawLine(rutopen, f, 45, f + kotafu2, 45)
-                g.DrawString(ss2, fnt, Brushes.Black, f, 40)
+                gg2.DrawString(ss1, fnt, Brushes.Black, 440, 40)
+                gg2.DrawLine(rutopen, f, 45, f + kotafu2, 45)
+                gg2.DrawString(ss2, fnt, Brushes.Black, f, 40)
                 ' With a √ the second term starts 15 pixels further right, leaving room for the
                 ' overline.
                 f1 = TextBox5.Text.Length * 29 + 460
 
                 '分母の入力
                 If s2 = -1 Then '√が使われていない時の処理
-                    g.DrawString(TextBox8.Text, fnt, Brushes.Black, f1, 40)
+                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, f1, 40)
                 Else
                     ss1 = TextBox8.Text.Substring(0, s2 + 1)
                     ss2 = TextBox8.Text.Substring(s2 + 1)
                     kotasoto2 = f + kotafu2 + ss1.Length * 29 + 2
                     kotafu2 = ss2.Length * 29 + 15
-                    g.DrawString(ss1, fnt, Brushes.Black, f1, 40)
-                    g.DrawLine(rutopen, kotasoto2, 45, kotasoto2 + kotafu2, 45)
+                    gg2.DrawString(ss1, fnt, Brushes.Black, f1, 40)
+                    gg2.DrawLine(rutopen, kotasoto2, 45, kotasoto2 + kotafu2, 45)
                     If ss1.Length > 2 Then
-                        g.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
                     Else
-                        g.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
                     End If
                 End If
             End If
@@ -872,10 +872,10 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
 
                     f2 = TextBox7.Text.Length * 27 + TextBox3.Text.Length * 27 + 30
                     f4 = (f + f2 + 445 - TextBox7.Text.Length * 27 - TextBox3.Text.Length * 27) / 2
-                    g.DrawString(TextBox7.Text, fnt, Brushes.Black, f4, 10)
-                    g.DrawString(TextBox3.Text, fnt, Brushes.Black, f1, 10)
+                    gg2.DrawString(TextBox7.Text, fnt, Brushes.Black, f4, 10)
+                    gg2.DrawString(TextBox3.Text, fnt, Brushes.Black, f1, 10)
                 Else
-                    g.DrawString(TextBox7.Text, fnt, Brushes.Black, 440, 10)
+                    gg2.DrawString(TextBox7.Text, fnt, Brushes.Black, 440, 10)
                     f1 = TextBox7.Text.Length * 29 + 445
                     '分母の入力
 
@@ -884,12 +884,12 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
                     kotasoto2 = kotafu2 + ss1.Length * 29 + f1 + 5
                     kotafu2 = ss2.Length * 29 + 15
 
-                    g.DrawString(ss1, fnt, Brushes.Black, f1, 10)
-                    g.DrawLine(rutopen, kotasoto2, 15, kotasoto2 + kotafu2, 15)
+                    gg2.DrawString(ss1, fnt, Brushes.Black, f1, 10)
+                    gg2.DrawLine(rutopen, kotasoto2, 15, kotasoto2 + kotafu2, 15)
                     If ss1.Length > 2 Then
-                        g.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 10)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 10)
                     Else
-                        g.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 10)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 10)
                     End If
                     f2 = TextBox7.Text.Length * 27 + TextBox3.Text.Length * 27 + 30
                 End If
@@ -898,40 +898,40 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
                 ss2 = TextBox7.Text.Substring(s1 + 1)
 
                 kotafu2 = ss2.Length * 27 + 15
-                g.DrawString(ss1, fnt, Brushes.Black, 440, 10)
-                g.DrawLine(rutopen, f, 15, f + kotafu2, 15)
-                g.DrawString(ss2, fnt, Brushes.Black, f, 10)
+                gg2.DrawString(ss1, fnt, Brushes.Black, 440, 10)
+                gg2.DrawLine(rutopen, f, 15, f + kotafu2, 15)
+                gg2.DrawString(ss2, fnt, Brushes.Black, f, 10)
                 f1 = TextBox7.Text.Length * 27 + 460
 
                 '分母の入力
                 If s2 = -1 Then '√が使われていない時の処理
-                    g.DrawString(TextBox3.Text, fnt, Brushes.Black, f1, 10)
+                    gg2.DrawString(TextBox3.Text, fnt, Brushes.Black, f1, 10)
                     f2 = kotafu2 + TextBox3.Text.Length * 27 + 5
                 Else
                     ss1 = TextBox3.Text.Substring(0, s2 + 1)
                     ss2 = TextBox3.Text.Substring(s2 + 1)
                     kotasoto2 = f + kotafu2 + ss1.Length * 27 + 5
                     kotafu2 = ss2.Length * 27 + 15
-                    g.DrawString(ss1, fnt, Brushes.Black, f1, 10)
-                    g.DrawLine(rutopen, kotasoto2, 15, kotasoto2 + kotafu2, 15)
+                    gg2.DrawString(ss1, fnt, Brushes.Black, f1, 10)
+                    gg2.DrawLine(rutopen, kotasoto2, 15, kotasoto2 + kotafu2, 15)
                     If ss1.Length > 2 Then
-                        g.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 27, 10)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 27, 10)
                     Else
-                        g.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 27, 10)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 27, 10)
                     End If
                     f2 = kotafu2 + TextBox3.Text.Length * 27 + 20
                 End If
             End If
             ' The fraction bar runs from x 450 to the right end of the numerator. The denominator
             ' is then centred under it at 27 pixels per character.
-            g.DrawLine(rutopen, 450, 68, f + f2, 68)
+            gg2.DrawLine(rutopen, 450, 68, f + f2, 68)
             f3 = (f + f2 - 455 - TextBox6.Text.Length * 27) / 2
-            g.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + f3, 70)
+            gg2.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + f3, 70)
         End If
 
-        g.Dispose()
-        rutopen5.Dispose()
-        PictureBox1.Image = canvas
+        gg2.Dispose()
+        penmaru.Dispose()
+        PictureBox1.Image = kaitoimage
         PictureBox1.BringToFront()
 
         ' Marks the problem as checked, so the next problem does not advance the record slot a

@@ -584,56 +584,56 @@ Public Class Form51
     ''' Each status panel builds a fresh bitmap for PictureBox3.
     ''' </summary>
     Sub kaitomae()
-        Dim kai As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(kai)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
         Dim fn As New Font("Arial", 20)
 
-        g.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        g.DrawString("答えを入れ", fn, Brushes.SlateGray, 13, 25)
-        g.DrawString("解答クリック", fn, Brushes.DimGray, 10, 65)
-        g.Dispose()
+        gg2.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gg2.DrawString("答えを入れ", fn, Brushes.SlateGray, 13, 25)
+        gg2.DrawString("解答クリック", fn, Brushes.DimGray, 10, 65)
+        gg2.Dispose()
         fn.Dispose()
         If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
-        PictureBox3.Image = kai
+        PictureBox3.Image = ob
     End Sub
     Sub kaitogosei()
-        Dim kai As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(kai)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
         Dim fn As New Font("Arial", 40, FontStyle.Bold)
 
-        g.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        g.DrawString("正解", fn, Brushes.Violet, 16, 36)
-        g.Dispose()
+        gg2.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gg2.DrawString("正解", fn, Brushes.Violet, 16, 36)
+        gg2.Dispose()
         fn.Dispose()
         If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
-        PictureBox3.Image = kai
+        PictureBox3.Image = ob
     End Sub
     Sub kaitogomati()
-        Dim kai As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(kai)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
         Dim fn As New Font("Arial", 30)
 
-        g.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        g.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gg2.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gg2.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
 
-        g.DrawString("間違い", fn, Brushes.Gray, 16, 39)
-        g.Dispose()
+        gg2.DrawString("間違い", fn, Brushes.Gray, 16, 39)
+        gg2.Dispose()
         fn.Dispose()
         If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
-        PictureBox3.Image = kai
+        PictureBox3.Image = ob
     End Sub
     Sub tokikata()
-        Dim kai As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(kai)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
         Dim fn As New Font("Arial", 20)
 
-        g.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        g.DrawString("次の問題を", fn, Brushes.SlateGray, 13, 25)
-        g.DrawString("　クリック", fn, Brushes.DimGray, 20, 65)
-        g.Dispose()
+        gg2.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gg2.DrawString("次の問題を", fn, Brushes.SlateGray, 13, 25)
+        gg2.DrawString("　クリック", fn, Brushes.DimGray, 20, 65)
+        gg2.Dispose()
         fn.Dispose()
         If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
-        PictureBox3.Image = kai
+        PictureBox3.Image = ob
     End Sub
 
 
@@ -645,23 +645,23 @@ Public Class Form51
         If monsuy = 0 Then monsuy = 10
         ' "/" is floating division, so 13/10 = 1.3 rounds up to 2.
         monsux = Math.Ceiling(monsu / 10)
-        Dim mon As New Bitmap(PictureBox1.Image)
+        Dim mondai As New Bitmap(PictureBox1.Image)
 
-        Dim gq1 As Graphics = Graphics.FromImage(canvasall)
-        gq1.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim gg2 As Graphics = Graphics.FromImage(canvasall)
+        gg2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form52.PictureBox1.Image IsNot Nothing Then
             ' A separate copy is drawn from, because the displayed image is canvasall itself, the
             ' bitmap being drawn on.
-            Dim q6 As New Bitmap(Form52.PictureBox1.Image)
+            Dim kiroku As New Bitmap(Form52.PictureBox1.Image)
 
-            gq1.DrawImage(q6, 0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
-            q6.Dispose()
+            gg2.DrawImage(kiroku, 0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
+            kiroku.Dispose()
         End If
 
         ' The 787×130 problem picture is scaled into a 200×50 thumbnail.
-        gq1.DrawImage(mon, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        gq1.Dispose()
-        mon.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose()
+        mondai.Dispose()
 
         Form52.PictureBox1.Image = canvasall
     End Sub
@@ -675,21 +675,21 @@ Public Class Form51
         If monsuy = 0 Then monsuy = 10
         monsux = Math.Ceiling(monsu / 10)
 
-        Dim mon As New Bitmap(PictureBox1.Image)
+        Dim mondai As New Bitmap(PictureBox1.Image)
 
-        Dim gq1 As Graphics = Graphics.FromImage(canvasall)
-        gq1.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim gg2 As Graphics = Graphics.FromImage(canvasall)
+        gg2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form52.PictureBox1.Image IsNot Nothing Then
-            Dim q6 As New Bitmap(Form52.PictureBox1.Image)
+            Dim kiroku As New Bitmap(Form52.PictureBox1.Image)
 
-            gq1.DrawImage(q6, 0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
-            q6.Dispose()
+            gg2.DrawImage(kiroku, 0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
+            kiroku.Dispose()
         End If
 
 
-        gq1.DrawImage(mon, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        gq1.Dispose()
-        mon.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose()
+        mondai.Dispose()
         Form52.PictureBox1.Image = canvasall
         monsu = monsu + 1
     End Sub
@@ -715,9 +715,9 @@ Public Class Form51
         Button2.Hide()
         Button1.Show()
         ' Drawing on a copy keeps the shared rutovas showing only the plain problem.
-        Dim pic As New Bitmap(PictureBox1.Image)
-        Dim gp As Graphics = Graphics.FromImage(pic)
-        Dim pn As New Pen(Color.Black, 5)
+        Dim kaitoimage As New Bitmap(PictureBox1.Image)
+        Dim gg2 As Graphics = Graphics.FromImage(kaitoimage)
+        Dim penmaru As New Pen(Color.Black, 5)
         Dim saki As Integer
         Dim atomozi As Integer
         Dim tesuu As Integer
@@ -730,26 +730,26 @@ Public Class Form51
                 Button1.Hide()
                 Button2.Show()
                 han = True
-                gp.Dispose()
-                pn.Dispose()
+                gg2.Dispose()
+                penmaru.Dispose()
                 Exit Sub
             End If
             ' Exact string match on both boxes joined. Sign, "√" and digit order must match
             ' kota1st or kota2st character for character. For example, "3√2" in TextBox5 and
             ' "-√15" in TextBox8 give "3√2-√15".
             If kota1st = TextBox5.Text + TextBox8.Text Then
-                gp.FillRectangle(Brushes.LightCyan, 450, 0, 600, 130)
+                gg2.FillRectangle(Brushes.LightCyan, 450, 0, 600, 130)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString()
             Else
                 If kota2st = TextBox5.Text + TextBox8.Text Then
-                    gp.FillRectangle(Brushes.LightCyan, 450, 0, 600, 130)
+                    gg2.FillRectangle(Brushes.LightCyan, 450, 0, 600, 130)
                     kaitogosei()
                     Button1.Focus()
                     Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString()
                 Else
-                    gp.FillRectangle(Brushes.Yellow, 450, 0, 600, 130)
+                    gg2.FillRectangle(Brushes.Yellow, 450, 0, 600, 130)
                     kaitogomati()
                     Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString()
                     If CheckBox1.Checked Then
@@ -779,22 +779,22 @@ Public Class Form51
             ' the characters after each "√".
             If siti = -1 Then   'ルートはないばあい
                 '一列目
-                gp.DrawString(TextBox5.Text, fnt, Brushes.Black, 450, 40)
+                gg2.DrawString(TextBox5.Text, fnt, Brushes.Black, 450, 40)
                 ' With no root in the first part, the second part starts right after it.
                 tesuu2 = TextBox5.Text.Length * 29 + 450
                 If siti1 = -1 Then
-                    gp.DrawString(TextBox8.Text, fnt, Brushes.Black, tesuu2, 40)
+                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, tesuu2, 40)
                 Else
                     uro1 = TextBox8.Text.Substring(0, siti1 + 1)
                     ukugo1 = TextBox8.Text.Substring(siti1 + 1)
                     saki = atomozi + uro1.Length * 29 + tesuu2 + 5
                     atomozi = ukugo1.Length * 29 + 15
-                    gp.DrawString(uro1, fnt, Brushes.Black, tesuu2, 40)
-                    gp.DrawLine(rutopen, saki, 45, saki + atomozi, 45)
+                    gg2.DrawString(uro1, fnt, Brushes.Black, tesuu2, 40)
+                    gg2.DrawLine(rutopen, saki, 45, saki + atomozi, 45)
                     If uro1.Length > 2 Then
-                        gp.DrawString(ukugo1, fnt, Brushes.Black, tesuu2 + uro1.Length * 29, 40)
+                        gg2.DrawString(ukugo1, fnt, Brushes.Black, tesuu2 + uro1.Length * 29, 40)
                     Else
-                        gp.DrawString(ukugo1, fnt, Brushes.Black, tesuu2 + uro1.Length * 29, 40)
+                        gg2.DrawString(ukugo1, fnt, Brushes.Black, tesuu2 + uro1.Length * 29, 40)
                     End If
                 End If
             Else  'ルートがある時
@@ -802,33 +802,33 @@ Public Class Form51
                 ukugo1 = TextBox5.Text.Substring(siti + 1)
                 ' The overline is the radicand width plus 15, e.g. "15" gives 73.
                 atomozi = ukugo1.Length * 29 + 15
-                gp.DrawString(uro1, fnt, Brushes.Black, 450, 40)
-                gp.DrawLine(rutopen, tesuu, 45, tesuu + atomozi, 45)
-                gp.DrawString(ukugo1, fnt, Brushes.Black, tesuu, 40)
+                gg2.DrawString(uro1, fnt, Brushes.Black, 450, 40)
+                gg2.DrawLine(rutopen, tesuu, 45, tesuu + atomozi, 45)
+                gg2.DrawString(ukugo1, fnt, Brushes.Black, tesuu, 40)
                 ' Starts 20 px further right than the no-root case.
                 tesuu2 = TextBox5.Text.Length * 29 + 470
 
                 If siti1 = -1 Then
-                    gp.DrawString(TextBox8.Text, fnt, Brushes.Black, tesuu2, 40)
+                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, tesuu2, 40)
                 Else
                     uro1 = TextBox8.Text.Substring(0, siti1 + 1)
                     ukugo1 = TextBox8.Text.Substring(siti1 + 1)
                     saki = tesuu + atomozi + uro1.Length * 29 + 2
                     atomozi = ukugo1.Length * 29 + 15
-                    gp.DrawString(uro1, fnt, Brushes.Black, tesuu2, 40)
-                    gp.DrawLine(rutopen, saki, 45, saki + atomozi, 45)
+                    gg2.DrawString(uro1, fnt, Brushes.Black, tesuu2, 40)
+                    gg2.DrawLine(rutopen, saki, 45, saki + atomozi, 45)
                     If uro1.Length > 2 Then
-                        gp.DrawString(ukugo1, fnt, Brushes.Black, tesuu2 + uro1.Length * 29, 40)
+                        gg2.DrawString(ukugo1, fnt, Brushes.Black, tesuu2 + uro1.Length * 29, 40)
                     Else
-                        gp.DrawString(ukugo1, fnt, Brushes.Black, tesuu2 + uro1.Length * 29, 40)
+                        gg2.DrawString(ukugo1, fnt, Brushes.Black, tesuu2 + uro1.Length * 29, 40)
                     End If
                 End If
             End If
         End If
 
-        gp.Dispose()
-        pn.Dispose()
-        PictureBox1.Image = pic
+        gg2.Dispose()
+        penmaru.Dispose()
+        PictureBox1.Image = kaitoimage
         PictureBox1.BringToFront()
         kaitohan = True
         han = False

@@ -492,63 +492,63 @@ Public Class Form61
     ''' </summary>
     Sub kaitomae()
 
-        Dim canvass As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gh As Graphics = Graphics.FromImage(canvass)
-        Dim fnt As New Font("Arial", 20)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
+        Dim fn As New Font("Arial", 20)
 
-        gh.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        gh.DrawString("答えを入れ", fnt, Brushes.SlateGray, 13, 25)
-        gh.DrawString("解答クリック", fnt, Brushes.DimGray, 10, 65)
+        gg2.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gg2.DrawString("答えを入れ", fn, Brushes.SlateGray, 13, 25)
+        gg2.DrawString("解答クリック", fn, Brushes.DimGray, 10, 65)
 
-        gh.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = canvass
+        gg2.Dispose()
+        fn.Dispose()
+        PictureBox3.Image = ob
     End Sub
     Sub kaitogosei()
 
 
-        Dim canvass As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gh As Graphics = Graphics.FromImage(canvass)
-        Dim fnt As New Font("Arial", 40, FontStyle.Bold)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
+        Dim fn As New Font("Arial", 40, FontStyle.Bold)
 
-        gh.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        gh.DrawString("正解", fnt, Brushes.Violet, 16, 36)
+        gg2.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gg2.DrawString("正解", fn, Brushes.Violet, 16, 36)
 
-        gh.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = canvass
+        gg2.Dispose()
+        fn.Dispose()
+        PictureBox3.Image = ob
 
 
     End Sub
     Sub kaitogomati()
 
-        Dim canvass As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gh As Graphics = Graphics.FromImage(canvass)
-        Dim fnt As New Font("Arial", 30)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
+        Dim fn As New Font("Arial", 30)
 
-        gh.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        gh.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-        gh.DrawString("間違い", fnt, Brushes.Gray, 16, 39)
+        gg2.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gg2.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gg2.DrawString("間違い", fn, Brushes.Gray, 16, 39)
 
-        gh.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = canvass
+        gg2.Dispose()
+        fn.Dispose()
+        PictureBox3.Image = ob
 
 
     End Sub
     Sub tokikata()
 
-        Dim canvass As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gh As Graphics = Graphics.FromImage(canvass)
-        Dim fnt As New Font("Arial", 20)
+        Dim ob As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gg2 As Graphics = Graphics.FromImage(ob)
+        Dim fn As New Font("Arial", 20)
 
-        gh.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        gh.DrawString("次の問題を", fnt, Brushes.SlateGray, 13, 25)
-        gh.DrawString("　クリック", fnt, Brushes.DimGray, 20, 65)
+        gg2.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gg2.DrawString("次の問題を", fn, Brushes.SlateGray, 13, 25)
+        gg2.DrawString("　クリック", fn, Brushes.DimGray, 20, 65)
 
-        gh.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = canvass
+        gg2.Dispose()
+        fn.Dispose()
+        PictureBox3.Image = ob
 
     End Sub
     ''' <summary>
@@ -568,22 +568,22 @@ Public Class Form61
         End If
         monsux = Math.Ceiling(monsu / 10)
 
-        Dim cutcutbmp As New Bitmap(PictureBox1.Image)
+        Dim mondai As New Bitmap(PictureBox1.Image)
 
-        Dim g As Graphics = Graphics.FromImage(canvasall)
+        Dim gg2 As Graphics = Graphics.FromImage(canvasall)
 
 
-        g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        gg2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         ' The existing sheet is copied into a new Bitmap before being drawn, since it may be the
         ' very canvasall being drawn on.
         If Form62.PictureBox1.Image Is Nothing = False Then
-            Dim cutcutb2 As New Bitmap(Form62.PictureBox1.Image)
-            g.DrawImage(cutcutb2, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
-            cutcutb2.Dispose()
+            Dim kiroku As New Bitmap(Form62.PictureBox1.Image)
+            gg2.DrawImage(kiroku, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
+            kiroku.Dispose()
         End If
-        g.DrawImage(cutcutbmp, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        g.Dispose()
-        cutcutbmp.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose()
+        mondai.Dispose()
 
         Form62.PictureBox1.Image = canvasall
     End Sub
@@ -603,19 +603,19 @@ Public Class Form61
         End If
         monsux = Math.Ceiling(monsu / 10)
 
-        Dim cutcutbmp As New Bitmap(PictureBox1.Image)
-        Dim g As Graphics = Graphics.FromImage(canvasall)
+        Dim mondai As New Bitmap(PictureBox1.Image)
+        Dim gg2 As Graphics = Graphics.FromImage(canvasall)
 
 
-        g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        gg2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form62.PictureBox1.Image Is Nothing = False Then
-            Dim cutcutb2 As New Bitmap(Form62.PictureBox1.Image)
-            g.DrawImage(cutcutb2, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
-            cutcutb2.Dispose()
+            Dim kiroku As New Bitmap(Form62.PictureBox1.Image)
+            gg2.DrawImage(kiroku, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
+            kiroku.Dispose()
         End If
-        g.DrawImage(cutcutbmp, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
-        g.Dispose()
-        cutcutbmp.Dispose()
+        gg2.DrawImage(mondai, (monsux - 1) * 250, (monsuy - 1) * 50, 200, 50)
+        gg2.Dispose()
+        mondai.Dispose()
 
         Form62.PictureBox1.Image = canvasall
 
@@ -651,9 +651,9 @@ Public Class Form61
         Button2.Hide()
         Button1.Show()
 
-        Dim cutcutbmp As New Bitmap(PictureBox1.Image)
-        Dim gf As Graphics = Graphics.FromImage(cutcutbmp)
-        Dim penb4 As New Pen(Color.Black, 5)
+        Dim kaitoimage As New Bitmap(PictureBox1.Image)
+        Dim gg2 As Graphics = Graphics.FromImage(kaitoimage)
+        Dim penmaru As New Pen(Color.Black, 5)
 
         If uekai = 3 Then 'プルだうん
             ' An empty answer restores the buttons and leaves without scoring or filing.
@@ -661,28 +661,28 @@ Public Class Form61
                 Button1.Hide()
                 Button2.Show()
                 han = True
-                gf.Dispose()
-                penb4.Dispose()
+                gg2.Dispose()
+                penmaru.Dispose()
                 Exit Sub
             End If
 
             If kota1st = TextBox5.Text & TextBox8.Text Then
 
-                gf.FillRectangle(Brushes.LightCyan, 575, 0, 600, 130)
+                gg2.FillRectangle(Brushes.LightCyan, 575, 0, 600, 130)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
 
             ElseIf kota2st = TextBox5.Text & TextBox8.Text Then
 
-                gf.FillRectangle(Brushes.LightCyan, 575, 0, 600, 130)
+                gg2.FillRectangle(Brushes.LightCyan, 575, 0, 600, 130)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
 
             Else
 
-                gf.FillRectangle(Brushes.Yellow, 575, 0, 600, 130)
+                gg2.FillRectangle(Brushes.Yellow, 575, 0, 600, 130)
                 kaitogomati()
                 Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                 If CheckBox1.Checked = True Then
@@ -711,22 +711,22 @@ Public Class Form61
         ' after √ gets an overbar. For "3√2": the bar runs from x = 640 to 684 at y = 45.
         If uekai = 3 Then 'プルだうん
             If t2 = -1 Then
-                gf.DrawString(TextBox5.Text, fnt, Brushes.Black, 575, 40)
+                gg2.DrawString(TextBox5.Text, fnt, Brushes.Black, 575, 40)
                 surf = TextBox5.Text.Length * 29 + 575
 
                 If t3 = -1 Then
-                    gf.DrawString(TextBox8.Text, fnt, Brushes.Black, surf, 40)
+                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, surf, 40)
                 Else
                     sbstr = TextBox8.Text.Substring(0, t3 + 1)
                     sbstr2 = TextBox8.Text.Substring(t3 + 1)
                     surf2 = sur + sbstr.Length * 29 + surf + 5
                     sur = sbstr2.Length * 29 + 15
-                    gf.DrawString(sbstr, fnt, Brushes.Black, surf, 40)
-                    gf.DrawLine(rutopen, surf2, 45, surf2 + sur, 45)
+                    gg2.DrawString(sbstr, fnt, Brushes.Black, surf, 40)
+                    gg2.DrawLine(rutopen, surf2, 45, surf2 + sur, 45)
                     If sbstr.Length > 2 Then
-                        gf.DrawString(sbstr2, fnt, Brushes.Black, surf + sbstr.Length * 29, 40)
+                        gg2.DrawString(sbstr2, fnt, Brushes.Black, surf + sbstr.Length * 29, 40)
                     Else
-                        gf.DrawString(sbstr2, fnt, Brushes.Black, surf + sbstr.Length * 29, 40)
+                        gg2.DrawString(sbstr2, fnt, Brushes.Black, surf + sbstr.Length * 29, 40)
                     End If
                 End If
             Else
@@ -736,14 +736,14 @@ Public Class Form61
                 sbstr2 = TextBox5.Text.Substring(t2 + 1)
 
                 sur = sbstr2.Length * 29 + 15
-                gf.DrawString(sbstr, fnt, Brushes.Black, 575, 40)
-                gf.DrawLine(rutopen, surf2, 45, surf2 + sur, 45)
-                gf.DrawString(sbstr2, fnt, Brushes.Black, surf2, 40)
+                gg2.DrawString(sbstr, fnt, Brushes.Black, 575, 40)
+                gg2.DrawLine(rutopen, surf2, 45, surf2 + sur, 45)
+                gg2.DrawString(sbstr2, fnt, Brushes.Black, surf2, 40)
 
                 surf = TextBox5.Text.Length * 29 + 575 + 20
 
                 If t3 = -1 Then
-                    gf.DrawString(TextBox8.Text, fnt, Brushes.Black, surf, 40)
+                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, surf, 40)
                 Else
                     sbstr = TextBox8.Text.Substring(0, t3 + 1)
                     sbstr2 = TextBox8.Text.Substring(t3 + 1)
@@ -752,12 +752,12 @@ Public Class Form61
 
                     sur = sbstr2.Length * 29 + 15
 
-                    gf.DrawString(sbstr, fnt, Brushes.Black, surf, 40)
-                    gf.DrawLine(rutopen, surf2, 45, surf2 + sur, 45)
+                    gg2.DrawString(sbstr, fnt, Brushes.Black, surf, 40)
+                    gg2.DrawLine(rutopen, surf2, 45, surf2 + sur, 45)
                     If sbstr.Length > 2 Then
-                        gf.DrawString(sbstr2, fnt, Brushes.Black, surf + sbstr.Length * 29, 40)
+                        gg2.DrawString(sbstr2, fnt, Brushes.Black, surf + sbstr.Length * 29, 40)
                     Else
-                        gf.DrawString(sbstr2, fnt, Brushes.Black, surf + sbstr.Length * 29, 40)
+                        gg2.DrawString(sbstr2, fnt, Brushes.Black, surf + sbstr.Length * 29, 40)
                     End If
                 End If
             End If
@@ -765,9 +765,9 @@ Public Class Form61
         End If
         ' kaitohan = True tells the next Button1 click that reportmondai has already advanced
         ' monsu, and han = False keeps Enter from marking it again.
-        gf.Dispose()
-        penb4.Dispose()
-        PictureBox1.Image = cutcutbmp
+        gg2.Dispose()
+        penmaru.Dispose()
+        PictureBox1.Image = kaitoimage
         PictureBox1.BringToFront()
         kaitohan = True
         han = False
