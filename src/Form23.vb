@@ -225,29 +225,29 @@ Public Class Form23
     Function rutosoto(itix As Integer, itiy As Integer, nsn As String, ssn As String, sisu As Integer) As Integer
         Dim s1 As Integer
         Dim sss As String
-        Dim fatai As Integer
+        Dim nsen As Integer
         If ssn = "" Then Return 0 ' zero nara shuuryou
         g.FillRectangle(Brushes.White, 0, 0, 350, 80)
         g.DrawString("√", fnbig, Brushes.Black, 0, 0)
         g.DrawString(ssn, fnbig, Brushes.Black, 38, 0)
         ' sisu is drawn as the exponent, and the "×" part moves past it.
         If sisu > 1 Then
-            fatai = 21
+            nsen = 21
             g.DrawString(sisu, fnsisu, Brushes.Black, 27 * ssn.Length + 38 + 7, 6)
         Else
-            fatai = 0
+            nsen = 0
         End If
-        ' With no factor the "×" is dropped, and fatai -10 pulls the bar and width in.
+        ' With no factor the "×" is dropped, and nsen -10 pulls the bar and width in.
         If nsn = "" Then
             sss = ""
-            fatai = -10
+            nsen = -10
         Else
             sss = "×" + nsn
         End If
-        g.DrawString(sss, fnbig, Brushes.Black, 27 * ssn.Length + 38 + fatai, 0)
-        g.DrawLine(rutopen, 38, 5, 27 * sss.Length + 82 + fatai + 27 * ssn.Length, 5)
+        g.DrawString(sss, fnbig, Brushes.Black, 27 * ssn.Length + 38 + nsen, 0)
+        g.DrawLine(rutopen, 38, 5, 27 * sss.Length + 82 + nsen + 27 * ssn.Length, 5)
         ggb.DrawImage(mgaa, itix, itiy)
-        s1 = 38 + 27 * sss.Length + 34 + fatai + 27 * ssn.Length
+        s1 = 38 + 27 * sss.Length + 34 + nsen + 27 * ssn.Length
         Return s1
     End Function
     Function rutosoto2(itix As Integer, itiy As Integer, nsn As String, ssn As String, sisu As Integer) As Integer
@@ -257,16 +257,16 @@ Public Class Form23
         g.FillRectangle(Brushes.White, 0, 0, 350, 80)
         g.DrawString("√", fnbig, Brushes.Black, 0, 0)
         g.DrawString(sss, fnbig, Brushes.Black, 38, 0)
-        Dim fatai As Integer
+        Dim nsen As Integer
         If sisu > 1 Then
-            fatai = 7
-            g.DrawString("2", fnsisu, Brushes.Black, 27 * sss.Length + 20 + 38 + 7 + fatai, 6)
+            nsen = 7
+            g.DrawString("2", fnsisu, Brushes.Black, 27 * sss.Length + 20 + 38 + 7 + nsen, 6)
         Else
-            fatai = 0
+            nsen = 0
         End If
-        g.DrawLine(rutopen, 38, 5, 27 * sss.Length + 20 + 38 + 28 + fatai, 5)
+        g.DrawLine(rutopen, 38, 5, 27 * sss.Length + 20 + 38 + 28 + nsen, 5)
         ggb.DrawImage(mgaa, itix, itiy)
-        s1 = 38 + 27 * sss.Length + 10 + 18 + 10 + fatai
+        s1 = 38 + 27 * sss.Length + 10 + 18 + 10 + nsen
         Return s1
     End Function
 

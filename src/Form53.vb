@@ -300,22 +300,22 @@ Public Class Form53
 
 
     ''' <summary>
-    ''' The local g shadows the field g, so mgaa is not touched here. It does overwrite the top of
+    ''' It draws into its own bitmap mg, so mgaa is not touched here. It does overwrite the top of
     ''' rutovas, so it must not run between drawing a row and copying that row into canvas.
     ''' </summary>
     Public Sub jyouhou()
         Dim mg As New Bitmap(200, 100)
-        Dim g As Graphics = Graphics.FromImage(mg)
+        Dim gg2 As Graphics = Graphics.FromImage(mg)
         ggb.FillRectangle(Brushes.White, 0, 0, 150, 100)
         Dim myou As Integer = ruto(0, 0, "a")
         ggb.DrawString("×", fnbig, Brushes.Black, myou, 0)
         Dim myou2 As Integer = ruto(myou + 50, 0, "b")
         ggb.DrawString("=", fnbig, Brushes.Black, myou + myou2 + 80, 0)
         ruto(myou + myou2 + 120, 0, "ab")
-        g.DrawImage(rutovas, 5, 5, 150, 220)
-        g.FillRectangle(Brushes.Blue, 135, 0, 140, 60)
+        gg2.DrawImage(rutovas, 5, 5, 150, 220)
+        gg2.FillRectangle(Brushes.Blue, 135, 0, 140, 60)
         ggb.FillRectangle(Brushes.White, 0, 0, 450, 100)
-        g.Dispose()
+        gg2.Dispose()
         mg.Dispose()
 
     End Sub
