@@ -1694,7 +1694,7 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         ' removed, since the second term's sign belongs in the next box.
         If TextBox5.Text <> "-" Or TextBox5.Text = "" Then
             If TextBox5.Text.Length > 1 Then
-                If (s.Substring(s.Length - 1, 1)) = "-" Then
+                If s.Substring(s.Length - 1, 1) = "-" Then
                     TextBox5.Text = s.Remove(s.Length - 1, 1)
                 End If
 
@@ -1702,7 +1702,7 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         End If
         If TextBox5.Text <> "+" Or TextBox5.Text = "" Then
             If TextBox5.Text.Length > 1 Then
-                If (s.Substring(s.Length - 1, 1)) = "+" Then
+                If s.Substring(s.Length - 1, 1) = "+" Then
                     TextBox5.Text = s.Remove(s.Length - 1, 1)
                 End If
 
@@ -1719,7 +1719,7 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         s = TextBox7.Text
         If TextBox7.Text <> "-" Or TextBox7.Text = "" Then
             If TextBox7.Text.Length > 1 Then
-                If (s.Substring(s.Length - 1, 1)) = "-" Then
+                If s.Substring(s.Length - 1, 1) = "-" Then
                     TextBox7.Text = s.Remove(s.Length - 1, 1)
                 End If
 
@@ -1727,7 +1727,7 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         End If
         If TextBox7.Text <> "+" Or TextBox7.Text = "" Then
             If TextBox7.Text.Length > 1 Then
-                If (s.Substring(s.Length - 1, 1)) = "+" Then
+                If s.Substring(s.Length - 1, 1) = "+" Then
                     TextBox7.Text = s.Remove(s.Length - 1, 1)
                 End If
             End If

@@ -239,7 +239,7 @@ Public Class Form46
         If sn = "1" Then
             ' Without a coefficient the numerator is narrower, so it gets its own offset: (267 +
             ' 45 − 81 − 115) / 2 = 58 for the same inputs.
-            tix = ((nakadukiki + 45 - usnki - 110 - 5) / 2)
+            tix = (nakadukiki + 45 - usnki - 110 - 5) / 2
             gb.DrawString("√", fnbig, Brushes.Black, tix, 1)
             gb.DrawString(usn, fnbig, Brushes.Black, 35 + tix, 1)
             gb.DrawLine(rutopen, 35 + tix, 6, 55 + usnki + tix, 6)

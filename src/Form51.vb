@@ -558,7 +558,7 @@ Public Class Form51
         End If
 
         ' The fraction bar sits at y 53, between the rows, and is as wide as the longer row.
-        gb.DrawLine(rutopen, 5, 53, (27) * str.Length + 20 + 38 + 10, 53)
+        gb.DrawLine(rutopen, 5, 53, 27 * str.Length + 20 + 38 + 10, 53)
 
         ggb.DrawImage(mgbb, itix, itiy)
         ' The width depends only on the longer string: 38 + 27·length + 20, e.g. 85 for one

@@ -576,7 +576,7 @@ Public Class Form61
         gg2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         ' The existing sheet is copied into a new Bitmap before being drawn, since it may be the
         ' very canvasall being drawn on.
-        If Form62.PictureBox1.Image Is Nothing = False Then
+        If Form62.PictureBox1.Image IsNot Nothing Then
             Dim kiroku As New Bitmap(Form62.PictureBox1.Image)
             gg2.DrawImage(kiroku, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
             kiroku.Dispose()
@@ -608,7 +608,7 @@ Public Class Form61
 
 
         gg2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-        If Form62.PictureBox1.Image Is Nothing = False Then
+        If Form62.PictureBox1.Image IsNot Nothing Then
             Dim kiroku As New Bitmap(Form62.PictureBox1.Image)
             gg2.DrawImage(kiroku, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
             kiroku.Dispose()
@@ -835,7 +835,7 @@ Public Class Form61
 
         moji1 = sss.Length - op2 - op4 - op5 - op5h
 
-        shisou1 = (moji1) * 30 + op2 * 31 + op4 * 18 + op5 * 15 + op5h * 40 + 7
+        shisou1 = moji1 * 30 + op2 * 31 + op4 * 18 + op5 * 15 + op5h * 40 + 7
 
         Return shisou1
     End Function
