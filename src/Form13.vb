@@ -121,8 +121,8 @@ Public Class Form13
     ''' not be empty, because String.Replace rejects an empty search string.
     ''' </summary>
     Function countchar(ss As String, ssc As String) As Integer
-        Dim sswa As String = ss.Replace(ssc, "")
-        countchar = ss.Length - sswa.Length
+        Dim ss2 As String = ss.Replace(ssc, "")
+        countchar = ss.Length - ss2.Length
     End Function
     ''' <summary>
     ''' Estimates the pixel width of an expression by character class: other characters 30, × ÷ and

@@ -132,11 +132,9 @@ Public Class Form23
     ''' gives occurrences times its length. An empty ssc makes String.Replace throw.
     ''' </summary>
     Function countchar(ss As String, ssc As String) As Integer
-        Dim suu As Integer = 0
-        Dim ss1 As String
-        ss1 = ss.Replace(ssc, "")
-        suu = ss.Length - ss1.Length
-        Return suu
+        Dim ss2 As String
+        ss2 = ss.Replace(ssc, "")
+        Return ss.Length - ss2.Length
     End Function
 
     ''' <summary>

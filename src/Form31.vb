@@ -1121,11 +1121,9 @@ Public Class Form31
     ''' is one character. An empty ssc makes String.Replace throw.
     ''' </summary>
     Function countchar(ss As String, ssc As String) As Integer
-        Dim ssw As String
-        Dim sss As Integer
-        ssw = ss.Replace(ssc, "")
-        sss = ss.Length - ssw.Length
-        Return sss
+        Dim ss2 As String
+        ss2 = ss.Replace(ssc, "")
+        Return ss.Length - ss2.Length
     End Function
     ''' <summary>
     ''' This estimates the drawn width in pixels: 30 per plain character, 31 per ×, ÷ or full-width

@@ -391,9 +391,8 @@ Public Class Form33
     ''' ArgumentException.
     ''' </summary>
     Public Function countchar(ss As String, ssc As String) As Integer
-        Dim s As String = ss.Replace(ssc, "")
-        Dim cnt As Integer = ss.Length - s.Length
-        Return cnt
+        Dim ss2 As String = ss.Replace(ssc, "")
+        Return ss.Length - ss2.Length
     End Function
     ''' <summary>
     ''' Estimates the drawn width in pixels: 31 per ×, ÷ or full-width ＋; 18 per ASCII "-", "(" or

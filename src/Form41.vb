@@ -1021,11 +1021,9 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
     ''' String.Replace throws on an empty old value. Example: ("a-b-c", "-") gives 2.
     ''' </summary>
     Function countchar(ss As String, ssc As String) As Integer
-        Dim xxx As String
-        Dim a As Integer
-        xxx = ss.Replace(ssc, "")
-        a = ss.Length - xxx.Length
-        Return a
+        Dim ss2 As String
+        ss2 = ss.Replace(ssc, "")
+        Return ss.Length - ss2.Length
     End Function
     ''' <summary>
     ''' Estimates the pixel width of sss. Ordinary characters count 30, ×, ÷ and full-width ＋ count

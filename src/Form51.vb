@@ -882,9 +882,8 @@ Public Class Form51
     ''' occurrences times its length.
     ''' </summary>
     Public Function countchar(ByVal ss As String, ByVal ssc As String) As Integer
-        Dim tes As String = ss.Replace(ssc, "")
-        Dim kazu As Integer = ss.Length - tes.Length
-        Return kazu
+        Dim ss2 As String = ss.Replace(ssc, "")
+        Return ss.Length - ss2.Length
     End Function
     ''' <summary>
     ''' Estimates width in px: 30 per digit, 31 per ×, ÷ or full-width ＋, 18 per -, ( or ), 15 per

@@ -324,8 +324,8 @@ Public Class Form53
     ''' 2. A longer ssc counts characters, not matches, and String.Replace throws on an empty ssc.
     ''' </summary>
     Public Function countchar(ss As String, ssc As String) As Integer
-        Dim sss As String = ss.Replace(ssc, "")
-        countchar = ss.Length - sss.Length
+        Dim ss2 As String = ss.Replace(ssc, "")
+        countchar = ss.Length - ss2.Length
 
     End Function
     ''' <summary>

@@ -801,11 +801,9 @@ Public Class Form61
     ''' String.Replace rejects an empty search string.
     ''' </summary>
     Function countchar(ss As String, ssc As String) As Integer
-        Dim cs0 As String
-        Dim cs As Integer
-        cs0 = ss.Replace(ssc, "")
-        cs = ss.Length - cs0.Length
-        Return cs
+        Dim ss2 As String
+        ss2 = ss.Replace(ssc, "")
+        Return ss.Length - ss2.Length
 
     End Function
 
