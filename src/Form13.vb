@@ -130,18 +130,18 @@ Public Class Form13
     ''' A half-width + is charged as an other character. "(2＋3)" gives 36 + 31 + 60 + 7 = 134.
     ''' </summary>
     Function dotsu(sss As String) As Integer
-        Dim maru1 As Integer = countchar(sss, "×")
-        Dim maru2 As Integer = countchar(sss, "÷")
-        Dim tasu As Integer = countchar(sss, "＋")
-        Dim marua As Integer = maru1 + maru2 + tasu
-        Dim hiku As Integer = countchar(sss, "-")
-        Dim kakkoopen As Integer = countchar(sss, "(")
-        Dim kakkoclose As Integer = countchar(sss, ")")
-        Dim kakkoa As Integer = hiku + kakkoopen + kakkoclose
-        Dim yokohaba As Integer = countchar(sss, " ")
-        Dim yokohabazenkaku As Integer = countchar(sss, "　")
-        Dim zifusuu As Integer = sss.Length - marua - kakkoa - yokohaba - yokohabazenkaku
-        dotsu = zifusuu * 30 + marua * 31 + kakkoa * 18 + yokohaba * 15 + yokohabazenkaku * 40 + 7
+        Dim kakek As Integer = countchar(sss, "×")
+        Dim waroki As Integer = countchar(sss, "÷")
+        Dim tasub As Integer = countchar(sss, "＋")
+        Dim keisu As Integer = kakek + waroki + tasub
+        Dim hugor As Integer = countchar(sss, "-")
+        Dim kakkoa As Integer = countchar(sss, "(")
+        Dim kakkob As Integer = countchar(sss, ")")
+        Dim hugosu As Integer = hugor + kakkoa + kakkob
+        Dim hankk As Integer = countchar(sss, " ")
+        Dim zenkk As Integer = countchar(sss, "　")
+        Dim mozi As Integer = sss.Length - keisu - hugosu - hankk - zenkk
+        dotsu = mozi * 30 + keisu * 31 + hugosu * 18 + hankk * 15 + zenkk * 40 + 7
     End Function
 
     ''' <summary>

@@ -368,12 +368,11 @@ Public Class Form21
         Dim hugosu As Integer = hugor + kakkoa + kakkob
         Dim hankk, zenkk As Integer
         hankk = countchar(sss, " "c) : zenkk = countchar(sss, "　")
-        Dim kugi As Integer = hankk
         Dim mozi As Integer = sss.Length - keisu - hugosu - hankk - zenkk
         ' Estimated pixel width: 30 per other character, 31 per ×, ÷ or ＋, 18 per minus or
         ' parenthesis, 15 per half-width space, 40 per full-width space, plus 7; e.g. "(-3)" gives
         ' 30 + 54 + 7 = 91.
-        dotsu = mozi * 30 + keisu * 31 + hugosu * 18 + kugi * 15 + zenkk * 40 + 7
+        dotsu = mozi * 30 + keisu * 31 + hugosu * 18 + hankk * 15 + zenkk * 40 + 7
     End Function
     ''' <summary>
     ''' Draws √(sn)², wrapping a negative in parentheses, and returns the width; e.g. a positive "3"

@@ -143,23 +143,19 @@ Public Class Form23
     ''' 73.
     ''' </summary>
     Function dotsu(sss As String) As Integer
-        Dim dottot As Integer
-        Dim dot1 As Integer = countchar(sss, "×")
-        Dim dot2 As Integer = countchar(sss, "÷")
-        Dim dot3 As Integer = countchar(sss, "＋")
-        Dim dotpuls As Integer = dot1 + dot2 + dot3
-        Dim dot4 As Integer = countchar(sss, "-")
-        Dim dot5 As Integer = countchar(sss, "(")
-        Dim dot6 As Integer = countchar(sss, ")")
-        Dim dotmai As Integer = dot4 + dot5 + dot6
-        Dim dot7 As Integer = countchar(sss, " ")
-        Dim dot8 As Integer = dot7
-        Dim dot9 As Integer = countchar(sss, "　")
-        Dim dot10 As Integer = dot9
-        Dim dot11 As Integer = sss.Length - dotpuls - dotmai - dot8 - dot10
-        dottot = dot11 * 30 + dotpuls * 31 + dotmai * 18 + dot8 * 15 +
-                 dot10 * 40 + 7
-        Return dottot
+        Dim kakek As Integer = countchar(sss, "×")
+        Dim waroki As Integer = countchar(sss, "÷")
+        Dim tasub As Integer = countchar(sss, "＋")
+        Dim keisu As Integer = kakek + waroki + tasub
+        Dim hugor As Integer = countchar(sss, "-")
+        Dim kakkoa As Integer = countchar(sss, "(")
+        Dim kakkob As Integer = countchar(sss, ")")
+        Dim hugosu As Integer = hugor + kakkoa + kakkob
+        Dim hankk As Integer = countchar(sss, " ")
+        Dim zenkk As Integer = countchar(sss, "　")
+        Dim mozi As Integer = sss.Length - keisu - hugosu - hankk - zenkk
+        Return mozi * 30 + keisu * 31 + hugosu * 18 + hankk * 15 +
+               zenkk * 40 + 7
     End Function
 
     Function rutonaka2(itix As Integer, itiy As Integer, fugo As Integer, sn As String) As Integer

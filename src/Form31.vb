@@ -1131,38 +1131,34 @@ Public Class Form31
     ''' "2×(-3)" gives 2·30 + 31 + 3·18 + 7 = 152.
     ''' </summary>
     Function dotsu(sss As String) As Integer
-        Dim kh As Integer '掛け算
-        Dim wh As Integer '割り算
-        Dim ph As Integer '足し算
-        Dim mh As Integer 'マイナス記号　　数字と記号がある場合
-        Dim sh As Integer 'スペース  半角
-        Dim zh As Integer 'スフェース 全角
-        Dim fi As Integer '文字数 辺長１
-        Dim fk As Integer '括弧
-        Dim fki As Integer '括弧内数字
-        Dim samo As Integer
+        Dim kakek As Integer '掛け算
+        Dim waroki As Integer '割り算
+        Dim tasub As Integer '足し算
+        Dim hugor As Integer 'マイナス記号　　数字と記号がある場合
+        Dim hankk As Integer 'スペース  半角
+        Dim zenkk As Integer 'スフェース 全角
+        Dim mozi As Integer '文字数 辺長１
+        Dim kakkoa As Integer '括弧
+        Dim kakkob As Integer '閉じ括弧
+        Dim keisu As Integer
 
-        kh = countchar(sss, "×")
-        wh = countchar(sss, "÷")
-        ph = countchar(sss, "＋")
-        samo = kh + wh + ph
+        kakek = countchar(sss, "×")
+        waroki = countchar(sss, "÷")
+        tasub = countchar(sss, "＋")
+        keisu = kakek + waroki + tasub
 
-        mh = countchar(sss, "-")
-        fk = countchar(sss, "(")
-        fki = countchar(sss, ")")
-        Dim kigosu As Integer
-        kigosu = mh + fk + fki
+        hugor = countchar(sss, "-")
+        kakkoa = countchar(sss, "(")
+        kakkob = countchar(sss, ")")
+        Dim hugosu As Integer
+        hugosu = hugor + kakkoa + kakkob
 
-        sh = countchar(sss, " ")
-        Dim sha As Integer
-        sha = sh
-        zh = countchar(sss, "　")
-        Dim shz As Integer
-        shz = zh
+        hankk = countchar(sss, " ")
+        zenkk = countchar(sss, "　")
 
-        fi = sss.Length - samo - kigosu - sha - shz
+        mozi = sss.Length - keisu - hugosu - hankk - zenkk
 
-        Return (fi * 30) + (samo * 31) + (kigosu * 18) + (sha * 15) + (shz * 40) + 7
+        Return mozi * 30 + keisu * 31 + hugosu * 18 + hankk * 15 + zenkk * 40 + 7
 
     End Function
 

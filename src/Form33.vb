@@ -400,23 +400,22 @@ Public Class Form33
     ''' gives 3*30+31+3*18+7 = 182. An ASCII "+" counts as 30.
     ''' </summary>
     Public Function dotsu(sss As String) As Integer
-        Dim ju1, ju2, ju3, ju4, ju5, ju6, ju7, ju8 As Integer
-        Dim mojix, mojix2 As Integer
-        Dim suutyuu, suuko As Integer
-        ju1 = countchar(sss, "×")
-        ju2 = countchar(sss, "÷")
-        ju3 = countchar(sss, "＋")
-        ju4 = ju1 + ju2 + ju3
-        ju5 = countchar(sss, "-")
-        ju6 = countchar(sss, "(")
-        ju7 = countchar(sss, ")")
-        ju8 = ju5 + ju6 + ju7
-        mojix = countchar(sss, " ")
-        mojix2 = countchar(sss, ChrW(&H3000))
+        Dim kakek, waroki, tasub, keisu, hugor, kakkoa, kakkob, hugosu As Integer
+        Dim hankk, zenkk As Integer
+        Dim mozi As Integer
+        kakek = countchar(sss, "×")
+        waroki = countchar(sss, "÷")
+        tasub = countchar(sss, "＋")
+        keisu = kakek + waroki + tasub
+        hugor = countchar(sss, "-")
+        kakkoa = countchar(sss, "(")
+        kakkob = countchar(sss, ")")
+        hugosu = hugor + kakkoa + kakkob
+        hankk = countchar(sss, " ")
+        zenkk = countchar(sss, ChrW(&H3000))
 
-        suuko = sss.Length - ju4 - ju8 - mojix - mojix2
-        suutyuu = suuko * 30 + ju4 * 31 + ju8 * 18 + mojix * 15 + mojix2 * 40 + 7
-        Return suutyuu
+        mozi = sss.Length - keisu - hugosu - hankk - zenkk
+        Return mozi * 30 + keisu * 31 + hugosu * 18 + hankk * 15 + zenkk * 40 + 7
     End Function
 
     ''' <summary>

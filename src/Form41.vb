@@ -1031,37 +1031,35 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
     ''' overall. Example: "(√2)" gives 2×30 + 2×18 + 7 = 103.
     ''' </summary>
     Public Function dotsu(sss As String) As Integer
-        Dim count2 As Integer
-        Dim kakezan, warizan, tashizan, l As Integer
+        Dim kakek, waroki, tasub, keisu As Integer
 
-        kakezan = countchar(sss, "×")
-        warizan = countchar(sss, "÷")
-        tashizan = countchar(sss, "＋")
-        l = kakezan + warizan + tashizan
+        kakek = countchar(sss, "×")
+        waroki = countchar(sss, "÷")
+        tasub = countchar(sss, "＋")
+        keisu = kakek + waroki + tasub
 
-        Dim makakko As Integer
-        Dim kakko1, makakkoa, kakko2 As Integer
-        makakkoa = countchar(sss, "-")
-        kakko1 = countchar(sss, "(")
-        kakko2 = countchar(sss, ")")
-        makakko = makakkoa + kakko1 + kakko2
+        Dim hugosu As Integer
+        Dim kakkoa, hugor, kakkob As Integer
+        hugor = countchar(sss, "-")
+        kakkoa = countchar(sss, "(")
+        kakkob = countchar(sss, ")")
+        hugosu = hugor + kakkoa + kakkob
 
 
-        Dim hankaku, zenkaku As Integer
-        hankaku = countchar(sss, " ")
-        zenkaku = countchar(sss, "　")
-        Dim mozilength As Integer
-        mozilength = sss.Length - l - makakko - hankaku - zenkaku
+        Dim hankk, zenkk As Integer
+        hankk = countchar(sss, " ")
+        zenkk = countchar(sss, "　")
+        Dim mozi As Integer
+        mozi = sss.Length - keisu - hugosu - hankk - zenkk
         Dim soudot As Integer
 
         '全部を足す
-        soudot = mozilength * 30
-        soudot = soudot + l * 31
-        soudot = soudot + makakko * 18
-        soudot = soudot + hankaku * 15
-        soudot = soudot + zenkaku * 40
-        count2 = soudot + 7
-        Return count2
+        soudot = mozi * 30
+        soudot = soudot + keisu * 31
+        soudot = soudot + hugosu * 18
+        soudot = soudot + hankk * 15
+        soudot = soudot + zenkk * 40
+        Return soudot + 7
     End Function
     '分母が整数の時
     Public Function rutobunyuri1(itix As Integer, itiy As Integer, fu As Integer, sn As String, usn As String, ssn As String) As Integer

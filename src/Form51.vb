@@ -891,21 +891,18 @@ Public Class Form51
     ''' character, ASCII "+" included, counts as a digit.
     ''' </summary>
     Public Function dotsu(ByVal sss As String) As Integer  ' 文字列　ｓｓｓの文字同士のかんかくを計算？
-        Dim kakezan As Integer = countchar(sss, "×")
-        Dim wariwari As Integer = countchar(sss, "÷")
-        Dim tashitasu As Integer = countchar(sss, "＋")
-        Dim zyoutusika As Integer = kakezan + wariwari + tashitasu
-        Dim minuna As Integer = countchar(sss, "-")
-        Dim hidarikako As Integer = countchar(sss, "(")
-        Dim migikako As Integer = countchar(sss, ")")
-        Dim hikizan As Integer = minuna + hidarikako + migikako
-        Dim aki As Integer = countchar(sss, " ")
-        Dim spa As Integer = aki
-        Dim zenkaku As Integer = countchar(sss, "　")
-        Dim space As Integer = zenkaku
-        Dim suuji As Integer = sss.Length - zyoutusika - hikizan - spa - space
-        Dim kazu As Integer = suuji * 30 + zyoutusika * 31 + hikizan * 18 + spa * 15 + space * 40 + 7
-        Return kazu
+        Dim kakek As Integer = countchar(sss, "×")
+        Dim waroki As Integer = countchar(sss, "÷")
+        Dim tasub As Integer = countchar(sss, "＋")
+        Dim keisu As Integer = kakek + waroki + tasub
+        Dim hugor As Integer = countchar(sss, "-")
+        Dim kakkoa As Integer = countchar(sss, "(")
+        Dim kakkob As Integer = countchar(sss, ")")
+        Dim hugosu As Integer = hugor + kakkoa + kakkob
+        Dim hankk As Integer = countchar(sss, " ")
+        Dim zenkk As Integer = countchar(sss, "　")
+        Dim mozi As Integer = sss.Length - keisu - hugosu - hankk - zenkk
+        Return mozi * 30 + keisu * 31 + hugosu * 18 + hankk * 15 + zenkk * 40 + 7
     End Function
 
     ''' <summary>

@@ -334,22 +334,20 @@ Public Class Form53
     ''' 7. The half-width "+" falls into the 30 px group.
     ''' </summary>
     Public Function dotsu(sss As String) As Integer
-        Dim kakeru As Integer = countchar(sss, "×")
-        Dim wru As Integer = countchar(sss, "÷")
-        Dim tasu As Integer = countchar(sss, "＋")
-        Dim kakki As Integer = kakeru + wru + tasu
-        Dim marainasu As Integer = countchar(sss, "-")
-        Dim hidari As Integer = countchar(sss, "(")
-        Dim migi As Integer = countchar(sss, ")")
-        Dim kakkon As Integer = marainasu + hidari + migi
-        Dim han As Integer = countchar(sss, " ")
-        Dim spa As Integer = han
-        Dim zenkaku As Integer = countchar(sss, "　")
-        Dim zen3 As Integer = zenkaku
-        Dim si As Integer = sss.Length - kakki - kakkon - spa - zen3
+        Dim kakek As Integer = countchar(sss, "×")
+        Dim waroki As Integer = countchar(sss, "÷")
+        Dim tasub As Integer = countchar(sss, "＋")
+        Dim keisu As Integer = kakek + waroki + tasub
+        Dim hugor As Integer = countchar(sss, "-")
+        Dim kakkoa As Integer = countchar(sss, "(")
+        Dim kakkob As Integer = countchar(sss, ")")
+        Dim hugosu As Integer = hugor + kakkoa + kakkob
+        Dim hankk As Integer = countchar(sss, " ")
+        Dim zenkk As Integer = countchar(sss, "　")
+        Dim mozi As Integer = sss.Length - keisu - hugosu - hankk - zenkk
 
         ' "(-3)" gives 1×30 + 3×18 + 7 = 91.
-        dotsu = si * 30 + kakki * 31 + kakkon * 18 + spa * 15 + zen3 * 40 + 7
+        dotsu = mozi * 30 + keisu * 31 + hugosu * 18 + hankk * 15 + zenkk * 40 + 7
 
     End Function
     ''' <summary>

@@ -813,29 +813,26 @@ Public Class Form61
     ''' cost 18, an ASCII space 15, a full-width space 40, plus 7 overall. "2×3" gives 98.
     ''' </summary>
     Function dotsu(sss As String) As Integer
-        Dim shisou1 As Integer
-        Dim op1, op2, op3, op4, op4h, op4k, op5, op5h, moji1 As Integer
+        Dim kakek, waroki, tasub, keisu, hugor, kakkoa, kakkob, hugosu, hankk, zenkk, mozi As Integer
 
-        op1 = countchar(sss, "×")
-        op2 = countchar(sss, "÷")
-        op3 = countchar(sss, "＋")
+        kakek = countchar(sss, "×")
+        waroki = countchar(sss, "÷")
+        tasub = countchar(sss, "＋")
 
-        op4 = countchar(sss, "-")
-        op4h = countchar(sss, "(")
-        op4k = countchar(sss, ")")
+        hugor = countchar(sss, "-")
+        kakkoa = countchar(sss, "(")
+        kakkob = countchar(sss, ")")
 
-        op5 = countchar(sss, " ")
-        op5h = countchar(sss, "　")
+        hankk = countchar(sss, " ")
+        zenkk = countchar(sss, "　")
 
-        op2 = op1 + op2 + op3
+        keisu = kakek + waroki + tasub
 
-        op4 = op4 + op4h + op4k
+        hugosu = hugor + kakkoa + kakkob
 
-        moji1 = sss.Length - op2 - op4 - op5 - op5h
+        mozi = sss.Length - keisu - hugosu - hankk - zenkk
 
-        shisou1 = moji1 * 30 + op2 * 31 + op4 * 18 + op5 * 15 + op5h * 40 + 7
-
-        Return shisou1
+        Return mozi * 30 + keisu * 31 + hugosu * 18 + hankk * 15 + zenkk * 40 + 7
     End Function
     ''' <summary>
     ''' Draws √ over sn squared, with a negative sn shown as (-sn). Returns the advance width, or 0
