@@ -344,7 +344,7 @@ Public Class Form33
 
             mojisu = usn + musn
             ' Centres the denominator. usn "3", musn "2" and mssn "5" give |1+1+1-1|*27/2+10 = 37.
-            Dim uuu As Integer = CInt(Math.Abs(usn.Length + musn.Length + 1 - mssn.Length) * 27 / 2 + 10)
+            Dim haba As Integer = CInt(Math.Abs(usn.Length + musn.Length + 1 - mssn.Length) * 27 / 2 + 10)
             gb.FillRectangle(Brushes.White, 0, 0, 350, 160)
             gb.DrawString(musn, fnbig, Brushes.Black, 0, 0)
             gb.DrawString("√", fnbig, Brushes.Black, musn.Length * 27, 0)
@@ -353,7 +353,7 @@ Public Class Form33
 
             If mssn = "1" Then
             Else
-                gb.DrawString(mssn, fnbig, Brushes.Black, uuu, 55)
+                gb.DrawString(mssn, fnbig, Brushes.Black, haba, 55)
                 gb.DrawLine(rutopen, 5, 53, 27 * mojisu.Length + 20 + 38 + 2, 53)
             End If
             ggb.DrawImage(mgbb, itix, itiy + siba)

@@ -387,7 +387,7 @@ Public Class Form61
     Function rutobun2(itix As Integer, itiy As Integer, usn As String, ssn As String) As Integer
         Dim itisenx As Integer
         Dim haba, span As Integer
-        Dim dweb As String
+        Dim lenhs As String
 
         If usn = "" Or ssn = "" Then
             Return 0
@@ -395,16 +395,16 @@ Public Class Form61
 
 
         If usn.Length > ssn.Length Then
-            dweb = usn
+            lenhs = usn
         Else
-            dweb = ssn
+            lenhs = ssn
         End If
         haba = Math.Abs(usn.Length - ssn.Length) * 27 / 2
 
         gb.FillRectangle(Brushes.White, 0, 0, 350, 160)
 
         If usn = "1" Then
-            span = (27 * dweb.Length + 68) / 2 - 15
+            span = (27 * lenhs.Length + 68) / 2 - 15
             gb.DrawString("1", fnbig, Brushes.Black, span, 1)
 
             gb.DrawString("√", fnbig, Brushes.Black, 0, 55)
@@ -434,11 +434,11 @@ Public Class Form61
             End If
         End If
 
-        gb.DrawLine(rutopen, 5, 53, 27 * dweb.Length + 20 + 38 + 10, 53)
+        gb.DrawLine(rutopen, 5, 53, 27 * lenhs.Length + 20 + 38 + 10, 53)
 
 
         ggb.DrawImage(mgbb, itix, itiy)
-        itisenx = 38 + 27 * dweb.Length + 20
+        itisenx = 38 + 27 * lenhs.Length + 20
 
         Return itisenx
     End Function
