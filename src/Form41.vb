@@ -795,35 +795,35 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         ' shown.
         Label10.Text = (Int32.Parse(Label8.Text) * 100 / Int32.Parse(Label6.Text)).ToString
         If uekai = 3 Then
-            Dim s1, s2, f, f1 As Integer
+            Dim s1, s2, x, x1 As Integer
             Dim kotafu2, kotasoto2 As Integer
             Dim ss1, ss2 As String
             '分子の入力
             s1 = TextBox5.Text.IndexOf("√")
             s2 = TextBox8.Text.IndexOf("√")
-            ' f is the x where the text after the first √ starts, at 30 pixels per character. With
+            ' x is where the text after the first √ starts, at 30 pixels per character. With
             ' no √ (s1 = -1) it is 445.
-            f = s1 * 30 + 480 - 5
+            x = s1 * 30 + 480 - 5
             ' Without a √ in the first term, the second term starts right after it at 29 pixels
             ' per character. Example: "3" puts it at x 474.
-            f1 = TextBox5.Text.Length * 29 + 445
+            x1 = TextBox5.Text.Length * 29 + 445
             If s1 = -1 Then
                 gg2.DrawString(TextBox5.Text, fnt, Brushes.Black, 440, 40)
                 '分母の入力
                 If s2 = -1 Then '√が使われていない時の処理
-                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, f1, 40)
+                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, x1, 40)
                 Else
                     ss1 = TextBox8.Text.Substring(0, s2 + 1)
                     ss2 = TextBox8.Text.Substring(s2 + 1)
-                    kotasoto2 = kotafu2 + ss1.Length * 29 + f1 + 5
+                    kotasoto2 = kotafu2 + ss1.Length * 29 + x1 + 5
                     kotafu2 = ss2.Length * 29 + 15
 
-                    gg2.DrawString(ss1, fnt, Brushes.Black, f1, 40)
+                    gg2.DrawString(ss1, fnt, Brushes.Black, x1, 40)
                     gg2.DrawLine(rutopen, kotasoto2, 45, kotasoto2 + kotafu2, 45)
                     If ss1.Length > 2 Then
-                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, x1 + ss1.Length * 29, 40)
                     Else
-                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, x1 + ss1.Length * 29, 40)
                     End If
                 End If
             Else
@@ -832,26 +832,26 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
 
                 kotafu2 = ss2.Length * 29 + 15
                 gg2.DrawString(ss1, fnt, Brushes.Black, 440, 40)
-                gg2.DrawLine(rutopen, f, 45, f + kotafu2, 45)
-                gg2.DrawString(ss2, fnt, Brushes.Black, f, 40)
+                gg2.DrawLine(rutopen, x, 45, x + kotafu2, 45)
+                gg2.DrawString(ss2, fnt, Brushes.Black, x, 40)
                 ' With a √ the second term starts 15 pixels further right, leaving room for the
                 ' overline.
-                f1 = TextBox5.Text.Length * 29 + 460
+                x1 = TextBox5.Text.Length * 29 + 460
 
                 '分母の入力
                 If s2 = -1 Then '√が使われていない時の処理
-                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, f1, 40)
+                    gg2.DrawString(TextBox8.Text, fnt, Brushes.Black, x1, 40)
                 Else
                     ss1 = TextBox8.Text.Substring(0, s2 + 1)
                     ss2 = TextBox8.Text.Substring(s2 + 1)
-                    kotasoto2 = f + kotafu2 + ss1.Length * 29 + 2
+                    kotasoto2 = x + kotafu2 + ss1.Length * 29 + 2
                     kotafu2 = ss2.Length * 29 + 15
-                    gg2.DrawString(ss1, fnt, Brushes.Black, f1, 40)
+                    gg2.DrawString(ss1, fnt, Brushes.Black, x1, 40)
                     gg2.DrawLine(rutopen, kotasoto2, 45, kotasoto2 + kotafu2, 45)
                     If ss1.Length > 2 Then
-                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, x1 + ss1.Length * 29, 40)
                     Else
-                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 40)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, x1 + ss1.Length * 29, 40)
                     End If
                 End If
             End If
@@ -859,39 +859,39 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
 
         End If
         If uekai = 2 Then
-            Dim s1, s2, f, f1, f2, f3, f4 As Integer
+            Dim s1, s2, x, x1, x2, x3, x4 As Integer
             Dim kotafu2, kotasoto2 As Integer
             Dim ss1, ss2 As String
             '分子の入力
             s1 = TextBox7.Text.IndexOf("√")
             s2 = TextBox3.Text.IndexOf("√")
-            f = s1 * 30 + 480 - 5
+            x = s1 * 30 + 480 - 5
             If s1 = -1 Then
                 If s2 = -1 Then
-                    f1 = 455 + TextBox7.Text.Length * 27
+                    x1 = 455 + TextBox7.Text.Length * 27
 
-                    f2 = TextBox7.Text.Length * 27 + TextBox3.Text.Length * 27 + 30
-                    f4 = (f + f2 + 445 - TextBox7.Text.Length * 27 - TextBox3.Text.Length * 27) / 2
-                    gg2.DrawString(TextBox7.Text, fnt, Brushes.Black, f4, 10)
-                    gg2.DrawString(TextBox3.Text, fnt, Brushes.Black, f1, 10)
+                    x2 = TextBox7.Text.Length * 27 + TextBox3.Text.Length * 27 + 30
+                    x4 = (x + x2 + 445 - TextBox7.Text.Length * 27 - TextBox3.Text.Length * 27) / 2
+                    gg2.DrawString(TextBox7.Text, fnt, Brushes.Black, x4, 10)
+                    gg2.DrawString(TextBox3.Text, fnt, Brushes.Black, x1, 10)
                 Else
                     gg2.DrawString(TextBox7.Text, fnt, Brushes.Black, 440, 10)
-                    f1 = TextBox7.Text.Length * 29 + 445
+                    x1 = TextBox7.Text.Length * 29 + 445
                     '分母の入力
 
                     ss1 = TextBox3.Text.Substring(0, s2 + 1)
                     ss2 = TextBox3.Text.Substring(s2 + 1)
-                    kotasoto2 = kotafu2 + ss1.Length * 29 + f1 + 5
+                    kotasoto2 = kotafu2 + ss1.Length * 29 + x1 + 5
                     kotafu2 = ss2.Length * 29 + 15
 
-                    gg2.DrawString(ss1, fnt, Brushes.Black, f1, 10)
+                    gg2.DrawString(ss1, fnt, Brushes.Black, x1, 10)
                     gg2.DrawLine(rutopen, kotasoto2, 15, kotasoto2 + kotafu2, 15)
                     If ss1.Length > 2 Then
-                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 10)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, x1 + ss1.Length * 29, 10)
                     Else
-                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 29, 10)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, x1 + ss1.Length * 29, 10)
                     End If
-                    f2 = TextBox7.Text.Length * 27 + TextBox3.Text.Length * 27 + 30
+                    x2 = TextBox7.Text.Length * 27 + TextBox3.Text.Length * 27 + 30
                 End If
             Else
                 ss1 = TextBox7.Text.Substring(0, s1 + 1)
@@ -899,34 +899,34 @@ System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
 
                 kotafu2 = ss2.Length * 27 + 15
                 gg2.DrawString(ss1, fnt, Brushes.Black, 440, 10)
-                gg2.DrawLine(rutopen, f, 15, f + kotafu2, 15)
-                gg2.DrawString(ss2, fnt, Brushes.Black, f, 10)
-                f1 = TextBox7.Text.Length * 27 + 460
+                gg2.DrawLine(rutopen, x, 15, x + kotafu2, 15)
+                gg2.DrawString(ss2, fnt, Brushes.Black, x, 10)
+                x1 = TextBox7.Text.Length * 27 + 460
 
                 '分母の入力
                 If s2 = -1 Then '√が使われていない時の処理
-                    gg2.DrawString(TextBox3.Text, fnt, Brushes.Black, f1, 10)
-                    f2 = kotafu2 + TextBox3.Text.Length * 27 + 5
+                    gg2.DrawString(TextBox3.Text, fnt, Brushes.Black, x1, 10)
+                    x2 = kotafu2 + TextBox3.Text.Length * 27 + 5
                 Else
                     ss1 = TextBox3.Text.Substring(0, s2 + 1)
                     ss2 = TextBox3.Text.Substring(s2 + 1)
-                    kotasoto2 = f + kotafu2 + ss1.Length * 27 + 5
+                    kotasoto2 = x + kotafu2 + ss1.Length * 27 + 5
                     kotafu2 = ss2.Length * 27 + 15
-                    gg2.DrawString(ss1, fnt, Brushes.Black, f1, 10)
+                    gg2.DrawString(ss1, fnt, Brushes.Black, x1, 10)
                     gg2.DrawLine(rutopen, kotasoto2, 15, kotasoto2 + kotafu2, 15)
                     If ss1.Length > 2 Then
-                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 27, 10)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, x1 + ss1.Length * 27, 10)
                     Else
-                        gg2.DrawString(ss2, fnt, Brushes.Black, f1 + ss1.Length * 27, 10)
+                        gg2.DrawString(ss2, fnt, Brushes.Black, x1 + ss1.Length * 27, 10)
                     End If
-                    f2 = kotafu2 + TextBox3.Text.Length * 27 + 20
+                    x2 = kotafu2 + TextBox3.Text.Length * 27 + 20
                 End If
             End If
             ' The fraction bar runs from x 450 to the right end of the numerator. The denominator
             ' is then centred under it at 27 pixels per character.
-            gg2.DrawLine(rutopen, 450, 68, f + f2, 68)
-            f3 = (f + f2 - 455 - TextBox6.Text.Length * 27) / 2
-            gg2.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + f3, 70)
+            gg2.DrawLine(rutopen, 450, 68, x + x2, 68)
+            x3 = (x + x2 - 455 - TextBox6.Text.Length * 27) / 2
+            gg2.DrawString(TextBox6.Text, fnt, Brushes.Black, 450 + x3, 70)
         End If
 
         gg2.Dispose()
